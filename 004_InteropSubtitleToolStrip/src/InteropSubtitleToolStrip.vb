@@ -271,7 +271,7 @@ Public Class InteropSubtitleToolStrip
     Private Sub Outline_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Outline.MouseDown
         ' The split button's own arrow is not used; a press right of ButtonBounds (the arrow area)
         ' opens cmOutline instead. Presses on the main part fall through to ButtonClick.
-        If e.X > Outline.ButtonBounds.Width Then
+        If e.X > Outline.ButtonBounds.Right Then
             Dim pclsLoc As Point = New Point(Outline.Bounds.X, Outline.Bounds.Y)
             Dim ptabLocScr As Point
 
@@ -294,7 +294,7 @@ Public Class InteropSubtitleToolStrip
         RaiseEvent ColorDropDownClicked(e.ClickedItem.Name)
     End Sub
     Private Sub Color_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Color.MouseDown
-        If e.X > Color.ButtonBounds.Width Then
+        If e.X > Color.ButtonBounds.Right Then
             Dim pclsLoc As Point = New Point(Color.Bounds.X, Color.Bounds.Y)
             Dim ptabLocScr As Point
 
@@ -316,7 +316,7 @@ Public Class InteropSubtitleToolStrip
     End Sub
 
     Private Sub Row_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Row.MouseDown
-        If e.X > Row.ButtonBounds.Width Then
+        If e.X > Row.ButtonBounds.Right Then
             Dim pclsLoc As Point = New Point(Row.Bounds.X, Row.Bounds.Y)
             Dim ptabLocScr As Point
 
@@ -342,7 +342,7 @@ Public Class InteropSubtitleToolStrip
     End Sub
 
     Private Sub Comments_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Comments.MouseDown
-        If e.X > Comments.ButtonBounds.Width Then
+        If e.X > Comments.ButtonBounds.Right Then
             Dim pclsLoc As Point = New Point(Comments.Bounds.X, Comments.Bounds.Y)
             Dim ptabLocScr As Point
 
@@ -489,46 +489,46 @@ Public Class InteropSubtitleToolStrip
 
 #Region "Drop-downs"
 
-    Private Sub Row1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row1.Click
         Row.Text = "R01"
     End Sub
 
-    Private Sub Row2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row2.Click
         Row.Text = "R02"
     End Sub
 
-    Private Sub Row3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row3.Click
         Row.Text = "R03"
     End Sub
 
-    Private Sub Row4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row4.Click
         Row.Text = "R04"
     End Sub
 
-    Private Sub Row5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row5.Click
         Row.Text = "R05"
     End Sub
-    Private Sub Row6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row6.Click
         Row.Text = "R06"
     End Sub
 
-    Private Sub Row7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row7.Click
         Row.Text = "R07"
     End Sub
 
-    Private Sub Row8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row8.Click
         Row.Text = "R08"
     End Sub
 
-    Private Sub Row9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row9.Click
         Row.Text = "R09"
     End Sub
 
-    Private Sub Row10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row10_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row10.Click
         Row.Text = "R10"
     End Sub
 
-    Private Sub Row11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Row11_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Row11.Click
         Row.Text = "R11"
     End Sub
 

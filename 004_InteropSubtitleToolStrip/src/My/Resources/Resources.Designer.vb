@@ -1,0 +1,121 @@
+Option Strict On
+Option Explicit On
+
+Imports System
+
+Namespace My.Resources
+    
+    '''<summary>
+    '''  A strongly-typed resource class, for looking up localized strings, etc.
+    '''</summary>
+    <Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "4.0.0.0"),  _
+     Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
+     Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _
+    Friend Module Resources
+        
+        Private resourceMan As Global.System.Resources.ResourceManager
+        
+        Private resourceCulture As Global.System.Globalization.CultureInfo
+        
+        '''<summary>
+        '''  Returns the cached ResourceManager instance used by this class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend ReadOnly Property ResourceManager() As Global.System.Resources.ResourceManager
+            Get
+                If Object.ReferenceEquals(resourceMan, Nothing) Then
+                    Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("InteropSubtitleToolStrip.Resources", GetType(Resources).Assembly)
+                    resourceMan = temp
+                End If
+                Return resourceMan
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Overrides the current thread's CurrentUICulture property for all
+        '''  resource lookups using this strongly typed resource class.
+        '''</summary>
+        <Global.System.ComponentModel.EditorBrowsableAttribute(Global.System.ComponentModel.EditorBrowsableState.Advanced)>  _
+        Friend Property Culture() As Global.System.Globalization.CultureInfo
+            Get
+                Return resourceCulture
+            End Get
+            Set
+                resourceCulture = value
+            End Set
+        End Property
+        
+        Friend ReadOnly Property addbefore_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("addbefore_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property addbefore_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("addbefore_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property addafter_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("addafter_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property addafter_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("addafter_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property delete_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("delete_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property delete_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("delete_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property mergelast_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("mergelast_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property mergelast_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("mergelast_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property mergenext_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("mergenext_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property mergenext_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("mergenext_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property split_new() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("split_new", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property split_old() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("split_old", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+    End Module
+End Namespace
