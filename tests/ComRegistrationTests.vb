@@ -11,7 +11,8 @@ Public Class ComRegistrationTests
     End Sub
 
     Public Shared ReadOnly Controls As New TheoryData(Of Type) From {
-        GetType(InteropSubtitleToolStrip.InteropSubtitleToolStrip)
+        GetType(InteropSubtitleToolStrip.InteropSubtitleToolStrip),
+        GetType(InteropTimelineSubtitle.InteropTimelineSubtitle)
     }
 
     <Theory, MemberData(NameOf(Controls))>

@@ -43,3 +43,18 @@ Friend Module Host
         Application.DoEvents()
     End Sub
 End Module
+
+''' <summary>
+''' Real keys on the X server, through xdotool: the pointer goes over the control first, so that
+''' its window gets the key events.
+''' </summary>
+Friend Module Keyboard
+    Public Sub Send(ByVal control As Control, ByVal xdotoolArgs As String)
+        Dim p As Point = control.PointToScreen(New Point(2, 2))
+        Using x As Process = Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " " & xdotoolArgs)
+            x.WaitForExit()
+        End Using
+        Threading.Thread.Sleep(200)
+        Application.DoEvents()
+    End Sub
+End Module

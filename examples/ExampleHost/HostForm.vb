@@ -7,6 +7,7 @@ Public Class HostForm
 
     Private ReadOnly events As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
     Private WithEvents toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
+    Private ReadOnly timeline As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 50, .BackColor = Color.Black}
 
     Public Shared Sub Main(ByVal args() As String)
         Application.Run(New HostForm())
@@ -16,7 +17,38 @@ Public Class HostForm
         Text = "Example host"
         Size = New Size(800, 600)
         Controls.Add(events)
+        Controls.Add(timeline)
         Controls.Add(toolStrip)
+        PlaceTimeline()
+    End Sub
+
+    ' A row of subtitle blocks, as the timeline shows them; the second one has an error.
+    Private Sub PlaceTimeline()
+        For i = 1 To 4
+            Dim block As New InteropTimelineSubtitle.InteropTimelineSubtitle With {
+                .SubtitleNumber = i, .Text = i & ": subtitle " & i, .Width = 60 + 30 * i,
+                .StartTimeString = "00:00:0" & i & ":00", .EndTimeString = "00:00:0" & i & ":20"}
+            block.Selected = False
+            block.HasError = (i = 2)
+            Dim name = "Block " & i
+            AddHandler block.Click, Sub()
+                                        ShowEvent(name & " Click")
+                                        For Each other As InteropTimelineSubtitle.InteropTimelineSubtitle In timeline.Controls
+                                            other.Selected = other Is block
+                                        Next
+                                    End Sub
+            AddHandler block.DblClick, Sub() ShowEvent(name & " DblClick")
+            AddHandler block.SelectedChanged, Sub(isSelected) ShowEvent(name & " SelectedChanged", isSelected)
+            AddHandler block.labelMouseDown, Sub(shift, x, y) ShowEvent(name & " labelMouseDown", shift, x, y)
+            AddHandler block.labelMouseMove, Sub(shift, x, y) ShowEvent(name & " labelMouseMove", shift, x, y)
+            AddHandler block.labelMouseUp, Sub(shift, x, y) ShowEvent(name & " labelMouseUp", shift, x, y)
+            AddHandler block.labelMouseLeave, Sub() ShowEvent(name & " labelMouseLeave")
+            AddHandler block.labelRightClick, Sub(shift, x) ShowEvent(name & " labelRightClick", shift, x)
+            AddHandler block.BorderMouseDown, Sub(ctrl, leftEdge, x, y) ShowEvent(name & " BorderMouseDown", ctrl, leftEdge, x, y)
+            AddHandler block.BorderMouseMove, Sub(ctrl, leftEdge, x, y) ShowEvent(name & " BorderMouseMove", ctrl, leftEdge, x, y)
+            AddHandler block.BorderMouseUp, Sub() ShowEvent(name & " BorderMouseUp")
+            timeline.Controls.Add(block)
+        Next
     End Sub
 
     Private Sub ShowEvent(ByVal source As String, ByVal ParamArray values() As Object)
