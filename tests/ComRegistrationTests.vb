@@ -12,7 +12,8 @@ Public Class ComRegistrationTests
 
     Public Shared ReadOnly Controls As New TheoryData(Of Type) From {
         GetType(InteropSubtitleToolStrip.InteropSubtitleToolStrip),
-        GetType(InteropTimelineSubtitle.InteropTimelineSubtitle)
+        GetType(InteropTimelineSubtitle.InteropTimelineSubtitle),
+        GetType(InteropNotes.InteropNotes)
     }
 
     <Theory, MemberData(NameOf(Controls))>

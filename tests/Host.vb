@@ -46,15 +46,55 @@ End Module
 
 ''' <summary>
 ''' Real keys on the X server, through xdotool: the pointer goes over the control first, so that
-''' its window gets the key events.
+''' its window gets the key events; the control's events are handled while the keys go down.
 ''' </summary>
 Friend Module Keyboard
     Public Sub Send(ByVal control As Control, ByVal xdotoolArgs As String)
         Dim p As Point = control.PointToScreen(New Point(2, 2))
         Using x As Process = Process.Start("xdotool", "mousemove " & p.X & " " & p.Y & " " & xdotoolArgs)
-            x.WaitForExit()
+            While Not x.WaitForExit(10)
+                Application.DoEvents()
+            End While
         End Using
         Threading.Thread.Sleep(200)
         Application.DoEvents()
     End Sub
+End Module
+
+''' <summary>
+''' Answers the next modal dialog (a message box, a file or font dialog) as its user would, from a
+''' timer that runs inside the dialog's own message loop. The list returned gets the dialog's
+''' message, or its title where it has none.
+''' </summary>
+Friend Module Dialogs
+    Public Function Answer(Optional ByVal action As Action(Of Form) = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                If dialog Is Nothing Then Return
+                timer.Dispose()
+                Dim message = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                seen.Add(If(message Is Nothing, dialog.Text, CStr(message.GetValue(dialog))))
+                If action Is Nothing Then action = Sub(f) Press(f, "OK")
+                action(dialog)
+            End Sub
+        timer.Start()
+        Return seen
+    End Function
+
+    Public Sub Press(ByVal dialog As Form, ByVal button As String)
+        dialog.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+    End Sub
+
+    ' Picks the file type (1-based, as FilterIndex) and types the file name, then presses the button.
+    Public Function ChooseFile(ByVal path As String, ByVal filterIndex As Integer, ByVal button As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim boxes = dialog.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).ToList()
+                   boxes(0).SelectedIndex = filterIndex - 1
+                   boxes(1).Text = path
+                   Press(dialog, button)
+               End Sub
+    End Function
 End Module

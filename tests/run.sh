@@ -5,4 +5,4 @@ cd "$(dirname "$0")/.."
 dotnet build SubtitleSuite.sln -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin/Debug/net48
-xvfb-run -a mono "$runner" Tests.dll -parallel none
+xvfb-run -a mono "$runner" Tests.dll -parallel none -noshadow

@@ -2,7 +2,6 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 Imports System.Runtime.InteropServices
 Imports System.Drawing
-<ComClass("b9c407fb-1625-4f43-a9eb-daba318e9785", "378b83fc-4a39-473a-af8b-7e04cc6730a5", "2319fbbd-d01b-460c-8a3d-0fd908ce09ca")> _
 Partial Public Class InteropNotes
     Inherits System.Windows.Forms.UserControl
 

@@ -5,6 +5,11 @@ Imports System.Text
 Partial Public Class InteropNotes
   Inherits System.Windows.Forms.UserControl
 
+  ' Set while a dead key is composing its character, and cleared by the next key without Shift.
+  Dim m_NoUnicode As Boolean
+  ' The external file that the text was last saved to.
+  Dim m_FileName As String
+
 #Region "Editing"
 
   Private Sub Underline_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Underline.Click, mnuUnderline.Click
@@ -291,37 +296,37 @@ Partial Public Class InteropNotes
 
     Dim col As Color = New Color
     If CType(sender, ToolStripMenuItem).Name = "RedToolStripMenuItem" Then
-      col = Color.Red
+      col = System.Drawing.Color.Red
     ElseIf CType(sender, ToolStripMenuItem).Name = "GreenToolStripMenuItem" Then
-      col = Color.Green
+      col = System.Drawing.Color.Green
     ElseIf CType(sender, ToolStripMenuItem).Name = "BlueToolStripMenuItem" Then
-      col = Color.Blue
+      col = System.Drawing.Color.Blue
     ElseIf CType(sender, ToolStripMenuItem).Name = "YellowToolStripMenuItem" Then
-      col = Color.Yellow
+      col = System.Drawing.Color.Yellow
     ElseIf CType(sender, ToolStripMenuItem).Name = "CyanToolStripMenuItem" Then
-      col = Color.Cyan
+      col = System.Drawing.Color.Cyan
     ElseIf CType(sender, ToolStripMenuItem).Name = "MagentaToolStripMenuItem" Then
-      col = Color.Magenta
+      col = System.Drawing.Color.Magenta
     ElseIf CType(sender, ToolStripMenuItem).Name = "MaroonToolStripMenuItem" Then
-      col = Color.Maroon
+      col = System.Drawing.Color.Maroon
     ElseIf CType(sender, ToolStripMenuItem).Name = "OliveToolStripMenuItem" Then
-      col = Color.Olive
+      col = System.Drawing.Color.Olive
     ElseIf CType(sender, ToolStripMenuItem).Name = "NavyToolStripMenuItem" Then
-      col = Color.Navy
+      col = System.Drawing.Color.Navy
     ElseIf CType(sender, ToolStripMenuItem).Name = "PurpleToolStripMenuItem" Then
-      col = Color.Purple
+      col = System.Drawing.Color.Purple
     ElseIf CType(sender, ToolStripMenuItem).Name = "TealToolStripMenuItem" Then
-      col = Color.Teal
+      col = System.Drawing.Color.Teal
     ElseIf CType(sender, ToolStripMenuItem).Name = "GreyToolStripMenuItem" Then
-      col = Color.Gray
+      col = System.Drawing.Color.Gray
     ElseIf CType(sender, ToolStripMenuItem).Name = "SilverToolStripMenuItem" Then
-      col = Color.Silver
+      col = System.Drawing.Color.Silver
     ElseIf CType(sender, ToolStripMenuItem).Name = "LimeToolStripMenuItem" Then
-      col = Color.Lime
+      col = System.Drawing.Color.Lime
     ElseIf CType(sender, ToolStripMenuItem).Name = "FuchsiaToolStripMenuItem" Then
-      col = Color.Fuchsia
+      col = System.Drawing.Color.Fuchsia
     ElseIf CType(sender, ToolStripMenuItem).Name = "AquaToolStripMenuItem" Then
-      col = Color.Aqua
+      col = System.Drawing.Color.Aqua
     End If
 
     rtbEdit.SelectionColor = col
@@ -664,6 +669,8 @@ Partial Public Class InteropNotes
       LastFoundLocation = rtbEdit.Find(txtFind.Text, LastFoundLocation, findOptions)
       If LastFoundLocation >= 0 Then LastFoundLocation += txtFind.Text.Length
     End If
+    ' Find selects the match on Windows but not under Mono, so the match is selected here.
+    If LastFoundLocation >= 0 Then rtbEdit.Select(LastFoundLocation - txtFind.Text.Length, txtFind.Text.Length)
     LastButtonWasNext = True
   End Sub
 
@@ -685,6 +692,7 @@ Partial Public Class InteropNotes
     LastFoundLocation = rtbEdit.Find(txtFind.Text, 0, LastFoundLocation, findOptions Or RichTextBoxFinds.Reverse)
 
     If LastFoundLocation >= 0 Then
+      rtbEdit.Select(LastFoundLocation, txtFind.Text.Length)
       LastFoundLocation -= txtFind.Text.Length
     End If
     LastButtonWasNext = False

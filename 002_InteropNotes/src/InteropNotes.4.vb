@@ -498,7 +498,7 @@ Partial Public Class InteropNotes
                 If charByteCounter = 1 Then
                     If curByte >= &H80 Then
                         'Judge which byte of UTF-8 count needs to be
-                        While ((curByte <= 1) And &H80) <> 0
+                        While charByteCounter < 8 AndAlso ((curByte << charByteCounter) And &H80) <> 0
                             charByteCounter += 1
                         End While
                         'No UTF-8 character string starts with 10.

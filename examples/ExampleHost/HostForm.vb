@@ -5,8 +5,10 @@
 Public Class HostForm
     Inherits Form
 
-    Private ReadOnly events As New ListBox With {.Dock = DockStyle.Fill, .IntegralHeight = False}
+    Private ReadOnly events As New ListBox With {.Dock = DockStyle.Right, .Width = 380, .IntegralHeight = False}
     Private WithEvents toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
+    Private WithEvents notes As New InteropNotes.InteropNotes With {.Dock = DockStyle.Fill, .ProjectFrameRate = 25}
+    Private ReadOnly clock As Stopwatch = Stopwatch.StartNew()
     Private ReadOnly timeline As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 50, .BackColor = Color.Black}
 
     Public Shared Sub Main(ByVal args() As String)
@@ -15,7 +17,8 @@ Public Class HostForm
 
     Public Sub New()
         Text = "Example host"
-        Size = New Size(800, 600)
+        Size = New Size(1000, 700)
+        Controls.Add(notes)
         Controls.Add(events)
         Controls.Add(timeline)
         Controls.Add(toolStrip)
@@ -82,5 +85,48 @@ Public Class HostForm
     End Sub
     Private Sub toolStrip_CommentDropDownClicked(ByVal ButtonName As String) Handles toolStrip.CommentDropDownClicked
         ShowEvent("CommentDropDownClicked", ButtonName)
+    End Sub
+
+    Private Sub notes_ButtonClicked(ByVal ButtonName As String) Handles notes.ButtonClicked
+        ShowEvent("Notes ButtonClicked", ButtonName)
+    End Sub
+    Private Sub notes_KeyPressed(ByVal KeyAscii As Short) Handles notes.KeyPressed
+        ShowEvent("Notes KeyPressed", KeyAscii)
+    End Sub
+    Private Sub notes_CtrlKKeyPress() Handles notes.CtrlKKeyPress
+        ShowEvent("Notes CtrlKKeyPress")
+    End Sub
+    Private Sub notes_SaveClicked() Handles notes.SaveClicked
+        ShowEvent("Notes SaveClicked")
+    End Sub
+    Private Sub notes_SaveDropDownClicked(ByVal ButtonName As String) Handles notes.SaveDropDownClicked
+        ShowEvent("Notes SaveDropDownClicked", ButtonName)
+    End Sub
+    Private Sub notes_OpenDropDownClicked(ByVal ButtonName As String) Handles notes.OpenDropDownClicked
+        ShowEvent("Notes OpenDropDownClicked", ButtonName)
+    End Sub
+    Private Sub notes_TimecodeFormatClicked() Handles notes.TimecodeFormatClicked
+        ShowEvent("Notes TimecodeFormatClicked")
+    End Sub
+    ' The host answers with the time since it started, as HH:MM:SS:FF at the project frame rate.
+    Private Sub notes_TimecodeInsertRequest() Handles notes.TimecodeInsertRequest
+        ShowEvent("Notes TimecodeInsertRequest")
+        Dim t As TimeSpan = clock.Elapsed
+        notes.InsertTimecode(t.ToString("hh\:mm\:ss") & ":" & CInt(Math.Floor(t.Milliseconds * notes.ProjectFrameRate / 1000)).ToString("00"))
+    End Sub
+    Private Sub notes_InternalSpellCheckStarted() Handles notes.InternalSpellCheckStarted
+        ShowEvent("Notes InternalSpellCheckStarted")
+    End Sub
+    Private Sub notes_InternalSpellCheckEnded() Handles notes.InternalSpellCheckEnded
+        ShowEvent("Notes InternalSpellCheckEnded")
+    End Sub
+    Private Sub notes_SpellCheckStarted() Handles notes.SpellCheckStarted
+        ShowEvent("Notes SpellCheckStarted")
+    End Sub
+    Private Sub notes_SpellCheckEnded() Handles notes.SpellCheckEnded
+        ShowEvent("Notes SpellCheckEnded")
+    End Sub
+    Private Sub notes_RTBTextChanged() Handles notes.RTBTextChanged
+        ShowEvent("Notes RTBTextChanged")
     End Sub
 End Class
