@@ -13,7 +13,8 @@ Public Class ComRegistrationTests
     Public Shared ReadOnly Controls As New TheoryData(Of Type) From {
         GetType(InteropSubtitleToolStrip.InteropSubtitleToolStrip),
         GetType(InteropTimelineSubtitle.InteropTimelineSubtitle),
-        GetType(InteropNotes.InteropNotes)
+        GetType(InteropNotes.InteropNotes),
+        GetType(InteropVideoProcessor.BackgroundWorkerVideo)
     }
 
     <Theory, MemberData(NameOf(Controls))>

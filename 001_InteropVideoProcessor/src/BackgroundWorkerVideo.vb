@@ -363,10 +363,10 @@ Partial Public Class BackgroundWorkerVideo
                 'assign the frame contents to framedata for extraction of shotcuts
                 m_totalAnalyserFrames = ClassVideoAnalyser.Analyser.totalFrames
                 ReDim m_ShotCutData(0 To (m_totalAnalyserFrames - 1))
-                ' This logs the length of the ReDim'd array, which equals totalFrames. The next
-                ' line replaces that array.
+                ' This logs the length of the ReDim'd array, which equals totalFrames and which
+                ' DetectCuts fills.
                 RaiseEvent UpdateProgress("m_ShotCutData.Length: " & m_ShotCutData.Length)
-                m_ShotCutData = ClassVideoAnalyser.Analyser.frameData.ToArray()
+                m_frameData = ClassVideoAnalyser.Analyser.frameData.ToArray()
 
                 RaiseEvent FinishAsyncEvent(True)
 

@@ -9,20 +9,29 @@ Public Class HostForm
     Private WithEvents toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
     Private WithEvents notes As New InteropNotes.InteropNotes With {.Dock = DockStyle.Fill, .ProjectFrameRate = 25}
     Private ReadOnly clock As Stopwatch = Stopwatch.StartNew()
+    Private WithEvents video As New InteropVideoProcessor.BackgroundWorkerVideo With {.Dock = DockStyle.Bottom}
+    Private ReadOnly videoFile As String
     Private ReadOnly timeline As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 50, .BackColor = Color.Black}
 
     Public Shared Sub Main(ByVal args() As String)
-        Application.Run(New HostForm())
+        Application.Run(New HostForm(args.FirstOrDefault()))
     End Sub
 
-    Public Sub New()
+    Public Sub New(ByVal videoFile As String)
+        Me.videoFile = videoFile
         Text = "Example host"
         Size = New Size(1000, 700)
         Controls.Add(notes)
         Controls.Add(events)
+        Controls.Add(video)
         Controls.Add(timeline)
         Controls.Add(toolStrip)
         PlaceTimeline()
+    End Sub
+
+    ' The video named on the command line is analysed once the form shows.
+    Private Sub HostForm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If videoFile IsNot Nothing Then video.StartProcessing(videoFile, 2000, 24, 0, 5, 255)
     End Sub
 
     ' A row of subtitle blocks, as the timeline shows them; the second one has an error.
@@ -128,5 +137,24 @@ Public Class HostForm
     End Sub
     Private Sub notes_RTBTextChanged() Handles notes.RTBTextChanged
         ShowEvent("Notes RTBTextChanged")
+    End Sub
+
+    Private Sub video_UpdateProgress(ByVal text As String) Handles video.UpdateProgress
+        ShowEvent("Video UpdateProgress", text)
+    End Sub
+    Private Sub video_ErrorEvent(ByVal text As String) Handles video.ErrorEvent
+        ShowEvent("Video ErrorEvent", text)
+    End Sub
+    Private Sub video_LabelClicked() Handles video.LabelClicked
+        ShowEvent("Video LabelClicked")
+        video.Cancel()
+    End Sub
+    ' When the analysis succeeds the host finds the cuts and lists their frames.
+    Private Sub video_FinishAsyncEvent(ByVal success As Boolean) Handles video.FinishAsyncEvent
+        ShowEvent("Video FinishAsyncEvent", success)
+        If Not success Then Return
+        video.DetectCuts()
+        Dim cuts = Enumerable.Range(0, video.totalAnalyserFrames).Where(Function(i) video.videoShotCutData(i))
+        ShowEvent("Video cuts at frames", String.Join(" ", cuts), "of " & video.totalAnalyserFrames, "mean " & video.MeanSampleValue)
     End Sub
 End Class
