@@ -397,6 +397,7 @@ Public Class clsSpotFile
         tags.Append("\bord" & CStr(My.Settings.RenderBorderSize) & " ")
         tags.Append("\3a&H" & Hex(My.Settings.RenderBorderAlpha) & " ")
         tags.Append("\shad" & CStr(My.Settings.RenderShadowSize) & " ")
+        tags.Append("}")
         Return tags.ToString
     End Function
     Public Sub ConvertToAss()
