@@ -5,7 +5,7 @@
 Public Class HostForm
     Inherits Form
 
-    Private ReadOnly events As New ListBox With {.Dock = DockStyle.Right, .Width = 380, .IntegralHeight = False}
+    Private ReadOnly eventList As New ListBox With {.Dock = DockStyle.Right, .Width = 380, .IntegralHeight = False}
     Private WithEvents toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
     Private WithEvents notes As New InteropNotes.InteropNotes With {.Dock = DockStyle.Fill, .ProjectFrameRate = 25}
     Private ReadOnly clock As Stopwatch = Stopwatch.StartNew()
@@ -22,7 +22,7 @@ Public Class HostForm
         Text = "Example host"
         Size = New Size(1000, 700)
         Controls.Add(notes)
-        Controls.Add(events)
+        Controls.Add(eventList)
         Controls.Add(video)
         Controls.Add(timeline)
         Controls.Add(toolStrip)
@@ -64,8 +64,8 @@ Public Class HostForm
     End Sub
 
     Private Sub ShowEvent(ByVal source As String, ByVal ParamArray values() As Object)
-        events.Items.Add(source & ": " & String.Join(", ", values))
-        events.TopIndex = events.Items.Count - 1
+        eventList.Items.Add(source & ": " & String.Join(", ", values))
+        eventList.TopIndex = eventList.Items.Count - 1
     End Sub
 
     Private Sub toolStrip_ButtonClicked(ByVal ButtonName As String) Handles toolStrip.ButtonClicked
