@@ -6,7 +6,7 @@ Public Class HostForm
     Inherits Form
 
     Private ReadOnly eventList As New ListBox With {.Dock = DockStyle.Right, .Width = 380, .IntegralHeight = False}
-    Private WithEvents toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
+    Private ReadOnly toolStrip As New InteropSubtitleToolStrip.InteropSubtitleToolStrip With {.Dock = DockStyle.Top}
     Private WithEvents notes As New InteropNotes.InteropNotes With {.Dock = DockStyle.Fill, .ProjectFrameRate = 25}
     Private ReadOnly clock As Stopwatch = Stopwatch.StartNew()
     Private WithEvents video As New InteropVideoProcessor.BackgroundWorkerVideo With {.Dock = DockStyle.Bottom}
@@ -26,6 +26,8 @@ Public Class HostForm
         Controls.Add(video)
         Controls.Add(timeline)
         Controls.Add(toolStrip)
+        WireToolStrip()
+        WireNotes()
         PlaceTimeline()
     End Sub
 
@@ -68,75 +70,38 @@ Public Class HostForm
         eventList.TopIndex = eventList.Items.Count - 1
     End Sub
 
-    Private Sub toolStrip_ButtonClicked(ByVal ButtonName As String) Handles toolStrip.ButtonClicked
-        ShowEvent("ButtonClicked", ButtonName)
-    End Sub
-    Private Sub toolStrip_RowButtonClicked() Handles toolStrip.RowButtonClicked
-        ShowEvent("RowButtonClicked")
-    End Sub
-    Private Sub toolStrip_RowDropDownClicked(ByVal ButtonName As String) Handles toolStrip.RowDropDownClicked
-        ShowEvent("RowDropDownClicked", ButtonName, "RowText " & toolStrip.RowText)
-    End Sub
-    Private Sub toolStrip_OutlineButtonClicked() Handles toolStrip.OutlineButtonClicked
-        ShowEvent("OutlineButtonClicked")
-    End Sub
-    Private Sub toolStrip_OutlineDropDownClicked(ByVal ButtonName As String) Handles toolStrip.OutlineDropDownClicked
-        ShowEvent("OutlineDropDownClicked", ButtonName)
-    End Sub
-    Private Sub toolStrip_ColorButtonClicked() Handles toolStrip.ColorButtonClicked
-        ShowEvent("ColorButtonClicked")
-    End Sub
-    Private Sub toolStrip_ColorDropDownClicked(ByVal ButtonName As String) Handles toolStrip.ColorDropDownClicked
-        ShowEvent("ColorDropDownClicked", ButtonName)
-    End Sub
-    Private Sub toolStrip_CommentButtonClicked() Handles toolStrip.CommentButtonClicked
-        ShowEvent("CommentButtonClicked")
-    End Sub
-    Private Sub toolStrip_CommentDropDownClicked(ByVal ButtonName As String) Handles toolStrip.CommentDropDownClicked
-        ShowEvent("CommentDropDownClicked", ButtonName)
+    Private Sub WireToolStrip()
+        AddHandler toolStrip.ButtonClicked, Sub(name) ShowEvent("ButtonClicked", name)
+        AddHandler toolStrip.RowButtonClicked, Sub() ShowEvent("RowButtonClicked")
+        AddHandler toolStrip.RowDropDownClicked, Sub(name) ShowEvent("RowDropDownClicked", name)
+        AddHandler toolStrip.OutlineButtonClicked, Sub() ShowEvent("OutlineButtonClicked")
+        AddHandler toolStrip.OutlineDropDownClicked, Sub(name) ShowEvent("OutlineDropDownClicked", name)
+        AddHandler toolStrip.ColorButtonClicked, Sub() ShowEvent("ColorButtonClicked")
+        AddHandler toolStrip.ColorDropDownClicked, Sub(name) ShowEvent("ColorDropDownClicked", name)
+        AddHandler toolStrip.CommentButtonClicked, Sub() ShowEvent("CommentButtonClicked")
+        AddHandler toolStrip.CommentDropDownClicked, Sub(name) ShowEvent("CommentDropDownClicked", name)
     End Sub
 
-    Private Sub notes_ButtonClicked(ByVal ButtonName As String) Handles notes.ButtonClicked
-        ShowEvent("Notes ButtonClicked", ButtonName)
+    Private Sub WireNotes()
+        AddHandler notes.ButtonClicked, Sub(name) ShowEvent("Notes ButtonClicked", name)
+        AddHandler notes.KeyPressed, Sub(key) ShowEvent("Notes KeyPressed", key)
+        AddHandler notes.CtrlKKeyPress, Sub() ShowEvent("Notes CtrlKKeyPress")
+        AddHandler notes.SaveClicked, Sub() ShowEvent("Notes SaveClicked")
+        AddHandler notes.SaveDropDownClicked, Sub(name) ShowEvent("Notes SaveDropDownClicked", name)
+        AddHandler notes.OpenDropDownClicked, Sub(name) ShowEvent("Notes OpenDropDownClicked", name)
+        AddHandler notes.TimecodeFormatClicked, Sub() ShowEvent("Notes TimecodeFormatClicked")
+        AddHandler notes.InternalSpellCheckStarted, Sub() ShowEvent("Notes InternalSpellCheckStarted")
+        AddHandler notes.InternalSpellCheckEnded, Sub() ShowEvent("Notes InternalSpellCheckEnded")
+        AddHandler notes.SpellCheckStarted, Sub() ShowEvent("Notes SpellCheckStarted")
+        AddHandler notes.SpellCheckEnded, Sub() ShowEvent("Notes SpellCheckEnded")
+        AddHandler notes.RTBTextChanged, Sub() ShowEvent("Notes RTBTextChanged")
     End Sub
-    Private Sub notes_KeyPressed(ByVal KeyAscii As Short) Handles notes.KeyPressed
-        ShowEvent("Notes KeyPressed", KeyAscii)
-    End Sub
-    Private Sub notes_CtrlKKeyPress() Handles notes.CtrlKKeyPress
-        ShowEvent("Notes CtrlKKeyPress")
-    End Sub
-    Private Sub notes_SaveClicked() Handles notes.SaveClicked
-        ShowEvent("Notes SaveClicked")
-    End Sub
-    Private Sub notes_SaveDropDownClicked(ByVal ButtonName As String) Handles notes.SaveDropDownClicked
-        ShowEvent("Notes SaveDropDownClicked", ButtonName)
-    End Sub
-    Private Sub notes_OpenDropDownClicked(ByVal ButtonName As String) Handles notes.OpenDropDownClicked
-        ShowEvent("Notes OpenDropDownClicked", ButtonName)
-    End Sub
-    Private Sub notes_TimecodeFormatClicked() Handles notes.TimecodeFormatClicked
-        ShowEvent("Notes TimecodeFormatClicked")
-    End Sub
+
     ' The host answers with the time since it started, as HH:MM:SS:FF at the project frame rate.
     Private Sub notes_TimecodeInsertRequest() Handles notes.TimecodeInsertRequest
         ShowEvent("Notes TimecodeInsertRequest")
         Dim t As TimeSpan = clock.Elapsed
         notes.InsertTimecode(t.ToString("hh\:mm\:ss") & ":" & CInt(Math.Floor(t.Milliseconds * notes.ProjectFrameRate / 1000)).ToString("00"))
-    End Sub
-    Private Sub notes_InternalSpellCheckStarted() Handles notes.InternalSpellCheckStarted
-        ShowEvent("Notes InternalSpellCheckStarted")
-    End Sub
-    Private Sub notes_InternalSpellCheckEnded() Handles notes.InternalSpellCheckEnded
-        ShowEvent("Notes InternalSpellCheckEnded")
-    End Sub
-    Private Sub notes_SpellCheckStarted() Handles notes.SpellCheckStarted
-        ShowEvent("Notes SpellCheckStarted")
-    End Sub
-    Private Sub notes_SpellCheckEnded() Handles notes.SpellCheckEnded
-        ShowEvent("Notes SpellCheckEnded")
-    End Sub
-    Private Sub notes_RTBTextChanged() Handles notes.RTBTextChanged
-        ShowEvent("Notes RTBTextChanged")
     End Sub
 
     Private Sub video_UpdateProgress(ByVal text As String) Handles video.UpdateProgress
