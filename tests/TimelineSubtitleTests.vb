@@ -134,4 +134,22 @@ Public Class TimelineSubtitleTests
         Assert.Equal({"border down True 3", "border move True 60", "selected True", "border move True 80",
                       "border up", "border down False 4", "border move False 2"}, raised)
     End Sub
+
+    <Fact>
+    Public Sub LosingFocusRaisesLeaveAndValidationOncePerChild()
+        Dim elsewhere As New TextBox()
+        block.FindForm().Controls.Add(elsewhere)
+        elsewhere.Focus()
+        Application.DoEvents()
+        Dim focus As New List(Of String)
+        AddHandler block.Leave, Sub() focus.Add("Leave")
+        AddHandler block.Validating, Sub() focus.Add("Validating")
+        AddHandler block.Validated, Sub() focus.Add("Validated")
+        Host.Invoke(block, "OnLostFocus", EventArgs.Empty)
+        Host.Invoke(block.labelMainPanel, "OnLostFocus", EventArgs.Empty)
+        Dim later As New TextBox()
+        block.panelFakeBorder.Controls.Add(later)
+        Host.Invoke(later, "OnLostFocus", EventArgs.Empty)
+        Assert.Equal({"Leave", "Validating", "Validated", "Leave", "Validating", "Validated", "Leave", "Validating", "Validated"}, focus)
+    End Sub
 End Class
