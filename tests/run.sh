@@ -5,5 +5,6 @@ cd "$(dirname "$0")/.."
 dotnet build SubtitleSuite.sln -nologo -v q
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd tests/bin/Debug/net48
+# A home of its own: Mono keeps the file dialogs' last folder and the registry there.
 # A dialog left unanswered would wait for ever: the run is bounded.
-timeout 1800 xvfb-run -a mono "$runner" Tests.dll -parallel none -noshadow
+HOME=$(mktemp -d) timeout 1800 xvfb-run -a mono "$runner" Tests.dll -parallel none -noshadow
