@@ -125,19 +125,20 @@ Public Class SourceFilter
     Inherits Filter
     Implements IAMStreamSelect
     Friend ReadOnly FileName As String
-    Friend ReadOnly Kinds As New List(Of String)
+    ' Each stream's codec type, then for video its width and height, as ffprobe lists them.
+    Friend ReadOnly Streams As New List(Of String())
     Friend Selected As Integer = -1
 
-    Friend Sub New(ByVal fileName As String, ByVal kinds As IEnumerable(Of String))
+    Friend Sub New(ByVal fileName As String, ByVal streams As IEnumerable(Of String()))
         Me.FileName = fileName
-        Me.Kinds.AddRange(kinds)
-        For i = 0 To Me.Kinds.Count - 1
+        Me.Streams.AddRange(streams)
+        For i = 0 To Me.Streams.Count - 1
             Pins.Add(New Pin(Me, PinDirection.Output, i))
         Next
     End Sub
 
     Public Function Enable(ByVal index As Integer, ByVal flags As AMStreamSelectEnableFlags) As Integer Implements IAMStreamSelect.Enable
-        If index < 0 OrElse index >= Kinds.Count Then Return E_INVALIDARG
+        If index < 0 OrElse index >= Streams.Count Then Return E_INVALIDARG
         If flags = AMStreamSelectEnableFlags.Enable Then Selected = index
         If flags = AMStreamSelectEnableFlags.DisableAll AndAlso Selected = index Then Selected = -1
         Return S_OK
@@ -192,10 +193,10 @@ Public Class FilterGraph
 
     Public Function AddSourceFilter(ByVal fileName As String, ByVal filterName As String, ByRef filter As IBaseFilter) As Integer Implements IGraphBuilder.AddSourceFilter
         If Not IO.File.Exists(fileName) Then Return VFW_E_NOT_FOUND
-        Dim kinds = Tool("ffprobe", "-v error -show_entries stream=codec_type -of csv=p=0 " & Quote(fileName)).
-            Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(k) k.Trim()).ToList()
-        If kinds.Count = 0 Then Return VFW_E_NOT_FOUND
-        Dim source As New SourceFilter(fileName, kinds)
+        Dim streams = Tool("ffprobe", "-v error -show_entries stream=codec_type,width,height -of csv=p=0 " & Quote(fileName)).
+            Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Select(Function(line) line.Trim().Split(","c)).ToList()
+        If streams.Count = 0 Then Return VFW_E_NOT_FOUND
+        Dim source As New SourceFilter(fileName, streams)
         filters.Add(source)
         filter = source
         Return S_OK
@@ -207,7 +208,7 @@ Public Class FilterGraph
         If output Is Nothing OrElse input Is Nothing Then Return E_INVALIDARG
         If output.ConnectedTo IsNot Nothing OrElse input.ConnectedTo IsNot Nothing Then Return VFW_E_ALREADY_CONNECTED
         Dim source = TryCast(output.Owner, SourceFilter)
-        If source IsNot Nothing AndAlso TypeOf input.Owner Is SampleGrabber AndAlso source.Kinds(output.Stream) <> "video" Then Return VFW_E_NO_ACCEPTABLE_TYPES
+        If source IsNot Nothing AndAlso TypeOf input.Owner Is SampleGrabber AndAlso source.Streams(output.Stream)(0) <> "video" Then Return VFW_E_NO_ACCEPTABLE_TYPES
         output.ConnectedTo = input
         input.ConnectedTo = output
         Return S_OK
@@ -230,8 +231,8 @@ Public Class FilterGraph
         If grabber Is Nothing Then Return S_OK
         Dim source = CType(grabber.Pins(0).ConnectedTo.Owner, SourceFilter)
         Dim bytesPerPixel As Integer = If(grabber.Media.subType = MediaSubType.RGB32, 4, 3)
-        Dim size = Tool("ffprobe", "-v error -select_streams " & grabber.Pins(0).ConnectedTo.Stream & " -show_entries stream=width,height -of csv=p=0 " & Quote(source.FileName)).Trim().Split(","c)
-        Dim frameLength As Integer = CInt(size(0)) * CInt(size(1)) * bytesPerPixel
+        Dim video() As String = source.Streams(grabber.Pins(0).ConnectedTo.Stream)
+        Dim frameLength As Integer = CInt(video(1)) * CInt(video(2)) * bytesPerPixel
         finished.Reset()
         decoder = Process.Start(New ProcessStartInfo("ffmpeg", "-nostdin -v error -i " & Quote(source.FileName) & " -map 0:" & grabber.Pins(0).ConnectedTo.Stream &
             " -vf vflip -f rawvideo -pix_fmt " & If(bytesPerPixel = 4, "bgr0", "bgr24") & " -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
