@@ -296,7 +296,7 @@ Public Class NotesTests
     <Fact>
     Public Sub KeysAndTheInsertMenuAskTheHostForTimecodes()
         Type("key ctrl+k")
-        Type("key alt+KP_0")
+        Type("keydown alt key --delay 100 KP_0 keyup alt")
         notes.btnInsert.ShowDropDown()
         Host.Click(notes.mnuInsertTimecode)
         notes.btnInsert.ShowDropDown()
