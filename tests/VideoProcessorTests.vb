@@ -73,6 +73,11 @@ Public Class VideoProcessorTests
         File.Delete(cutsFile)
         Assert.Equal(29, lines.Length)
         Assert.Equal({"CUT " & video.videoFrameData(10), "CUT " & video.videoFrameData(20)}, lines.Where(Function(l) l.StartsWith("CUT")))
+        ' A second call at a sensitivity that no peak reaches leaves no cut of the first marked.
+        video.Sensitivity = 200
+        video.DetectCuts()
+        File.Delete(cutsFile)
+        Assert.Empty(Enumerable.Range(0, 30).Where(Function(i) video.videoShotCutData(i)))
     End Sub
 
     <Fact>
@@ -96,13 +101,28 @@ Public Class VideoProcessorTests
     End Sub
 
     <Fact>
-    Public Sub CancelEndsTheWorkWithoutSuccess()
+    Public Sub CancelARestartOrAFailureEndsTheWorkWithoutSuccess()
         Dim longVideo = MakeVideo("long.avi", "testsrc=s=320x240:d=60:r=25")
         video.StartProcessing(longVideo, 500, 24, 0, 5, 255)
         video.Cancel()
         WaitForFinish()
         Assert.Equal(False, finished)
         Assert.Contains("RunWorker cancelled", raised)
+        ' Starting again while busy ends the earlier run, then the new one runs to its end.
+        finished = Nothing
+        video.StartProcessing(longVideo, 500, 24, 0, 5, 255)
+        video.StartProcessing(threeShots, 500, 24, 0, 5, 255)
+        Assert.Equal(False, finished)
+        finished = Nothing
+        WaitForFinish()
+        Assert.Equal(True, finished)
+        Assert.Equal(30, video.totalAnalyserFrames)
+        ' The work fails.
+        AddHandler video.BackgroundWorkerShotCuts.DoWork, Sub() Throw New IOException("decoder failed")
+        finished = Nothing
+        Analyse(threeShots)
+        Assert.Equal(False, finished)
+        Assert.Contains("RunWorker errored: decoder failed", raised)
     End Sub
 
     <Fact>

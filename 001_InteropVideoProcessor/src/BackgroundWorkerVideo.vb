@@ -304,9 +304,12 @@ Partial Public Class BackgroundWorkerVideo
         RaiseEvent UpdateProgress("In StartProcessing")
         If BackgroundWorkerShotCuts.IsBusy = True Then
             RaiseEvent WorkerIsBusy()
-            ' CancelAsync does not wait for the worker. RunWorkerAsync below throws if the worker
-            ' is still busy by then.
+            ' CancelAsync does not wait for the worker, so the earlier run is let finish here:
+            ' RunWorkerAsync below throws while the worker is still busy.
             BackgroundWorkerShotCuts.CancelAsync()
+            While BackgroundWorkerShotCuts.IsBusy
+                Application.DoEvents()
+            End While
         End If
         m_fileName = fileName
         m_sampleSize = sampleSize
@@ -354,6 +357,10 @@ Partial Public Class BackgroundWorkerVideo
                 'Reporting progress must be done manually and does not happen automatically by the BW component
                 RaiseEvent FinishAsyncEvent(False)
                 RaiseEvent UpdateProgress("RunWorker cancelled")
+            ElseIf e.Error IsNot Nothing Then
+                ' ProcessFile threw: its frame data is not whole.
+                RaiseEvent FinishAsyncEvent(False)
+                RaiseEvent UpdateProgress("RunWorker errored: " & e.Error.Message)
             Else
                 Me.ProgressBar1.Value = 0
                 Me.Label1.Text = "Copying video data..."
@@ -412,7 +419,8 @@ Partial Public Class BackgroundWorkerVideo
 
 #Region "shotcut detection"
     Public Sub DetectCuts()
-        ' False overwrites any earlier file. The folder is not created here.
+        ' False overwrites any earlier file. The folder is created when it is missing.
+        My.Computer.FileSystem.CreateDirectory("c:\VideoCuts")
         Dim sw As System.IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter("c:\VideoCuts\cuts.dat", False)
         Dim iFrame As Integer = 0
         Dim sample As Single = 0
@@ -423,7 +431,9 @@ Partial Public Class BackgroundWorkerVideo
 
         ' The default of 4 is stored back, so the Sensitivity property reads 4 afterwards.
         If m_Sensitivity = 0 Then m_Sensitivity = 4
-
+        ' The flags and the mean of an earlier call are cleared.
+        Array.Clear(m_ShotCutData, 0, m_ShotCutData.Length)
+        m_meanSampleValue = 0
 
         ' Needs at least two frames. With one frame the mean below divides 0 by 0, and the Integer
         ' conversion of that result throws.
@@ -432,13 +442,11 @@ Partial Public Class BackgroundWorkerVideo
             m_meanSampleValue = m_meanSampleValue + m_frameData(iFrame)
         Next iFrame
         ' Frame 0 is left out of the sum, and the divisor is Length - 1. For frames 10, 20, 30
-        ' this gives (20 + 30) / 2 = 25. The total is added to the value left from any earlier
-        ' call.
+        ' this gives (20 + 30) / 2 = 25.
         m_meanSampleValue = m_meanSampleValue / (m_frameData.Length - 1)
 
-        ' The differences cover Length - 1 pairs but are divided by Length. For frames 10, 20, 30
-        ' this gives 20 / 3, which rounds to 7 on assignment to Integer.
-        avgDiff = avgDiff / m_frameData.Length
+        ' The differences cover Length - 1 pairs. For frames 10, 20, 30 this gives 20 / 2 = 10.
+        avgDiff = avgDiff / (m_frameData.Length - 1)
 
         For iFrame = 1 To m_frameData.Length - 1
             leftSample = m_frameData(iFrame - 1)
