@@ -349,8 +349,8 @@ Public Class NotesTests
     Public Sub EncodingTypeTellsTheEncodingOfAFile()
         Dim cases = {Tuple.Create(New Byte() {&HEF, &HBB, &HBF, &H41}, Encoding.UTF8),
                      Tuple.Create(Encoding.UTF8.GetBytes("Ωmega άλφα"), Encoding.UTF8),
-                     Tuple.Create(New Byte() {&HFF, &HFE, &H41, 0}, Encoding.Unicode),
-                     Tuple.Create(New Byte() {&HFE, &HFF, 0, &H41}, Encoding.BigEndianUnicode),
+                     Tuple.Create(New Byte() {&HFF, &HFE, &H42, 0}, Encoding.Unicode),
+                     Tuple.Create(New Byte() {&HFE, &HFF, &H4, &H10}, Encoding.BigEndianUnicode),
                      Tuple.Create(New Byte() {&HE1, &HEB, &HF6, &HE1}, Encoding.Default)}
         For Each item In cases
             File.WriteAllBytes(FileIn("e.txt"), item.Item1)

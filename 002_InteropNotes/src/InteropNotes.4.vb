@@ -221,6 +221,7 @@ Partial Public Class InteropNotes
             RaiseEvent SpellCheckEnded()
             SpellCheck = lines
         Catch ex As Exception
+            If wordApp IsNot Nothing Then CType(wordApp, Word._Application).Quit(saveChanges)
             MsgBox("Interop: " & If(ex.InnerException IsNot Nothing, ex.InnerException.ToString(), ex.ToString()), MsgBoxStyle.OkOnly)
         End Try
     End Function
@@ -454,11 +455,11 @@ Partial Public Class InteropNotes
         ''' </summary> 
         ''' <param name="FILE_NAME">File Path</param> 
         Public Shared Function [GetType](ByVal FILE_NAME As String) As Encoding
-            ' Opens the file read-only and closes it after detection.
-            Dim fs As New FileStream(FILE_NAME, FileMode.Open, FileAccess.Read)
-            Dim EncodingType As Encoding = [GetType](fs)
-            fs.Close()
-            Return EncodingType
+            ' Opens the file read-only and closes it after detection, also when detection throws.
+            Using fs As New FileStream(FILE_NAME, FileMode.Open, FileAccess.Read)
+                Dim EncodingType As Encoding = [GetType](fs)
+                Return EncodingType
+            End Using
         End Function
 
         ''' <summary> 
@@ -480,9 +481,9 @@ Partial Public Class InteropNotes
             ' reported as UTF-8; the byte-order-mark checks run only when that test fails.
             If IsUTF8Bytes(ss) OrElse (ss(0) = &HEF AndAlso ss(1) = &HBB AndAlso ss(2) = &HBF) Then
                 reVal = Encoding.UTF8
-            ElseIf ss(0) = &HFE AndAlso ss(1) = &HFF AndAlso ss(2) = &H0 Then
+            ElseIf ss.Length > 1 AndAlso ss(0) = &HFE AndAlso ss(1) = &HFF Then
                 reVal = Encoding.BigEndianUnicode
-            ElseIf ss(0) = &HFF AndAlso ss(1) = &HFE AndAlso ss(2) = &H41 Then
+            ElseIf ss.Length > 1 AndAlso ss(0) = &HFF AndAlso ss(1) = &HFE Then
                 reVal = Encoding.Unicode
             End If
             r.Close()
