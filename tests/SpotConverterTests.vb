@@ -91,6 +91,8 @@ Public Class SpotConverterTests
                       "Dialogue: 0,0:00:05.00,0:00:06.00,StyleStripe,,0,0,518,,{\an3}{\xbord360}Mixed {\i1} word {\i0} here"},
                      Dialogues(Path.Combine(folder, "western.ass")))
         Assert.Equal(New Byte() {&HEF, &HBB, &HBF}, File.ReadAllBytes(Path.Combine(folder, "western.ass")).Take(3))
+        Convert("empty.spt", 0, New Subtitle() {})
+        Assert.Empty(Dialogues(Path.Combine(folder, "empty.ass")))
     End Sub
 
     <Fact>
@@ -124,7 +126,14 @@ Public Class SpotConverterTests
         Dim unicode = Dialogs.Answer()
         Convert("old.sptx", 0, western, version:=6)
         Assert.False(File.Exists(Path.Combine(folder, "old.ass")))
-        Assert.Equal({"This is not a valid Spot file", "This is not a valid Spot Unicode file"}, seen.Concat(unicode))
+        ' A file that ends inside its records.
+        Dim truncated = Dialogs.Answer()
+        SpotFiles.Write(spt, 0, western)
+        File.WriteAllBytes(spt, File.ReadAllBytes(spt).Take(200).ToArray())
+        internalSubtitleFilename = Path.Combine(folder, "broken.ass")
+        converted = New clsSpotFile(spt)
+        Assert.False(File.Exists(internalSubtitleFilename))
+        Assert.Equal({"This is not a valid Spot file", "This is not a valid Spot Unicode file", "This is not a valid Spot file"}, seen.Concat(unicode).Concat(truncated))
     End Sub
 
     <Fact>
@@ -185,5 +194,10 @@ Public Class SpotConverterTests
         File.WriteAllText(Path.Combine(folder, "text.mkv"), "not media")
         Assert.True(New clsAudioPlayer(Path.Combine(folder, "text.mkv")).failed)
         Assert.True(New clsAudioPlayer(Path.Combine(folder, "missing.mkv")).failed)
+        Dim silent = Path.Combine(folder, "video-only.mkv")
+        Using ffmpeg = Process.Start("ffmpeg", "-nostdin -v error -y -f lavfi -i testsrc=d=1:s=64x48 -c:v mpeg4 " & silent)
+            ffmpeg.WaitForExit()
+        End Using
+        Assert.True(New clsAudioPlayer(silent).failed)
     End Sub
 End Class

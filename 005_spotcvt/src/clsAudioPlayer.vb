@@ -36,7 +36,7 @@ Public Class clsAudioPlayer
 
             ' Only the output pin at index 1 is rendered; any other output pins stay unconnected.
             Dim downloadedPinOut = DsFindPin.ByDirection(sourceFilter, PinDirection.Output, 1)
-            gb.Render(downloadedPinOut)
+            DsError.ThrowExceptionForHR(gb.Render(downloadedPinOut))
 
 
             ' Nothing when the source filter lacks IAMStreamSelect; SetAudioStream then returns
@@ -73,7 +73,7 @@ Public Class clsAudioPlayer
     Public Function Play() As Boolean
         Try
 
-            MediaControl.Run()
+            DsError.ThrowExceptionForHR(MediaControl.Run())
             Playing = True
         Catch ex As Exception
             Return False
@@ -86,7 +86,7 @@ Public Class clsAudioPlayer
     Public Function Pause() As Boolean
         Try
 
-            MediaControl.Pause()
+            DsError.ThrowExceptionForHR(MediaControl.Pause())
 
             Playing = False
         Catch ex As Exception

@@ -122,114 +122,121 @@ Public Class clsSpotFile
         Dim tmpString, tmpcomment As String
         Dim tmpCue As String
         Dim i, k As Integer
-        FileGet(fileNo, SpotHeader)
+        Try
+            FileGet(fileNo, SpotHeader)
 
-        ' A file is accepted only if its stored header length equals the size of SPOTFILEHEADER as
-        ' VB lays it out. Changing any header field changes which files are accepted.
-        If SpotHeader.HeaderLen <> Len(SpotHeader) Then
+            ' A file is accepted only if its stored header length equals the size of SPOTFILEHEADER as
+            ' VB lays it out. Changing any header field changes which files are accepted.
+            If SpotHeader.HeaderLen <> Len(SpotHeader) Then
+                MsgBox("This is not a valid Spot file")
+                FileClose(fileNo)
+                Return False
+            End If
+            ' Hebrew and Arabic files set isRTL. This makes every ASS style use the Arabic charset
+            ' value 178.
+            If SpotHeader.FileCharSet = CHARSET_HEBREW Or SpotHeader.FileCharSet = CHARSET_ARABIC Then
+                isRTL = True
+            Else
+                isRTL = False
+            End If
+            ' OneFrame is the frame length in milliseconds and is used for all cue conversions.
+            ' Example: 25 fps gives 1000 / 25 = 40.
+            Select Case SpotHeader.FrameRate
+                Case 23
+                    OneFrame = 41.708374
+                Case 30
+                    If SpotHeader.DropFrame = True Then
+                        OneFrame = 33.3667
+                    Else
+                        OneFrame = 33.333332
+                    End If
+                Case Else
+                    OneFrame = 1000 / SpotHeader.FrameRate
+            End Select
+            tmpString = ""
+            tmpcomment = ""
+            ' Each record is followed directly by SubtitleLen bytes of text and CommentsLen bytes of
+            ' comment. They must be read in this order to stay aligned with the file.
+            For i = 0 To SpotHeader.TotalSubtitles - 1
+                lstSubtitle.Add(New clsSubtitleTemplate)
+
+                FileGet(fileNo, SpotFile)
+                tmpCue = SpotFile.InCue
+                lstSubtitle(i).TimeIn = Trim(tmpCue)
+                tmpCue = SpotFile.OutCue
+                lstSubtitle(i).AllItalics = CBool(SpotFile.Italics)
+                lstSubtitle(i).TimeOut = Trim(tmpCue)
+                lstSubtitle(i).Outline = SpotFile.Outline
+                lstSubtitle(i).HAlign = SpotFile.Align
+                lstSubtitle(i).Row = SpotFile.Row
+                ' Eleven zeros match the fixed eleven-character ForcedAlign field.
+                lstSubtitle(i).ForcedAlign = "00000000000"
+                lstSubtitle(i).VAlign = SpotFile.Row
+
+                For k = 1 To SpotFile.SubtitleLen
+                    FileGet(fileNo, tmpcharacter)
+                    ' Each byte is held as one character. CharsetTextToUnicode turns the characters
+                    ' back into bytes with code page 1252 and decodes them with the file's code page.
+                    tmpString &= Chr(tmpcharacter)
+                Next
+
+                tmpString = CharsetTextToUnicode(tmpString, SpotHeader.FileCharSet)
+
+                Dim sArr As String() 'array for holding split lines
+                Dim c As String = ""
+                ' Whole-subtitle italics wrap each line separately. Blank lines are dropped. Example:
+                ' "A" CRLF "B" becomes {\i1}A{\i0}\N{\i1}B{\i0}.
+                If SpotFile.Italics <> 0 Then
+                    sArr = tmpString.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                    For s = 0 To sArr.Length - 1
+                        c &= "{\i1}" & sArr(s) & "{\i0}" & IIf(s <> sArr.Length - 1, "\N", "")
+                    Next
+                    c = c.Replace(vbLf, "")
+                    tmpString = c
+                End If
+                ' The < and > characters mark inline italics in the source text. They are converted
+                ' after the whole-line italics.
+                tmpString = Replace(tmpString, "<", "{\i1} ")
+                tmpString = Replace(tmpString, ">", " {\i0}")
+                lstSubtitle(i).Text = tmpString
+                tmpString = ""
+
+                ' The comment bytes are stored as read, without the code page conversion applied to
+                ' the subtitle text.
+                For k = 1 To SpotFile.CommentsLen
+                    FileGet(fileNo, tmpcharacter)
+                    tmpcomment &= Chr(tmpcharacter)
+
+                Next
+
+                lstSubtitle(i).Comment = tmpcomment
+
+                tmpcomment = ""
+
+
+            Next
+
+            ' The ForcedAlign blocks, one per subtitle, come after all the subtitle records, so they
+            ' can only be read once the main loop is done. If a read fails, the remaining subtitles
+            ' keep the all-zero default.
+            If Left(SpotHeader.Reserved, 13) = "ForcedAlign=1" Then
+                Try
+
+
+                    For i = 0 To SpotHeader.TotalSubtitles - 1
+                        FileGet(fileNo, ExtraData)
+                        lstSubtitle(i).ForcedAlign = ExtraData.ForcedAlign
+                    Next
+                Catch ex As Exception
+
+                End Try
+            End If
+        Catch ex As Exception
+            ' A file that ends before its records do is not a valid Spot file either.
             MsgBox("This is not a valid Spot file")
             FileClose(fileNo)
             Return False
-        End If
-        ' Hebrew and Arabic files set isRTL. This makes every ASS style use the Arabic charset
-        ' value 178.
-        If SpotHeader.FileCharSet = CHARSET_HEBREW Or SpotHeader.FileCharSet = CHARSET_ARABIC Then
-            isRTL = True
-        Else
-            isRTL = False
-        End If
-        ' OneFrame is the frame length in milliseconds and is used for all cue conversions.
-        ' Example: 25 fps gives 1000 / 25 = 40.
-        Select Case SpotHeader.FrameRate
-            Case 23
-                OneFrame = 41.708374
-            Case 30
-                If SpotHeader.DropFrame = True Then
-                    OneFrame = 33.3667
-                Else
-                    OneFrame = 33.333332
-                End If
-            Case Else
-                OneFrame = 1000 / SpotHeader.FrameRate
-        End Select
-        tmpString = ""
-        tmpcomment = ""
-        ' Each record is followed directly by SubtitleLen bytes of text and CommentsLen bytes of
-        ' comment. They must be read in this order to stay aligned with the file.
-        For i = 0 To SpotHeader.TotalSubtitles - 1
-            lstSubtitle.Add(New clsSubtitleTemplate)
-
-            FileGet(fileNo, SpotFile)
-            tmpCue = SpotFile.InCue
-            lstSubtitle(i).TimeIn = Trim(tmpCue)
-            tmpCue = SpotFile.OutCue
-            lstSubtitle(i).AllItalics = CBool(SpotFile.Italics)
-            lstSubtitle(i).TimeOut = Trim(tmpCue)
-            lstSubtitle(i).Outline = SpotFile.Outline
-            lstSubtitle(i).HAlign = SpotFile.Align
-            lstSubtitle(i).Row = SpotFile.Row
-            ' Eleven zeros match the fixed eleven-character ForcedAlign field.
-            lstSubtitle(i).ForcedAlign = "00000000000"
-            lstSubtitle(i).VAlign = SpotFile.Row
-
-            For k = 1 To SpotFile.SubtitleLen
-                FileGet(fileNo, tmpcharacter)
-                ' Each byte is held as one character. CharsetTextToUnicode turns the characters
-                ' back into bytes with code page 1252 and decodes them with the file's code page.
-                tmpString &= Chr(tmpcharacter)
-            Next
-
-            tmpString = CharsetTextToUnicode(tmpString, SpotHeader.FileCharSet)
-
-            Dim sArr As String() 'array for holding split lines
-            Dim c As String = ""
-            ' Whole-subtitle italics wrap each line separately. Blank lines are dropped. Example:
-            ' "A" CRLF "B" becomes {\i1}A{\i0}\N{\i1}B{\i0}.
-            If SpotFile.Italics <> 0 Then
-                sArr = tmpString.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-                For s = 0 To sArr.Length - 1
-                    c &= "{\i1}" & sArr(s) & "{\i0}" & IIf(s <> sArr.Length - 1, "\N", "")
-                Next
-                c = c.Replace(vbLf, "")
-                tmpString = c
-            End If
-            ' The < and > characters mark inline italics in the source text. They are converted
-            ' after the whole-line italics.
-            tmpString = Replace(tmpString, "<", "{\i1} ")
-            tmpString = Replace(tmpString, ">", " {\i0}")
-            lstSubtitle(i).Text = tmpString
-            tmpString = ""
-
-            ' The comment bytes are stored as read, without the code page conversion applied to
-            ' the subtitle text.
-            For k = 1 To SpotFile.CommentsLen
-                FileGet(fileNo, tmpcharacter)
-                tmpcomment &= Chr(tmpcharacter)
-
-            Next
-
-            lstSubtitle(i).Comment = tmpcomment
-
-            tmpcomment = ""
-
-
-        Next
-
-        ' The ForcedAlign blocks, one per subtitle, come after all the subtitle records, so they
-        ' can only be read once the main loop is done. If a read fails, the remaining subtitles
-        ' keep the all-zero default.
-        If Left(SpotHeader.Reserved, 13) = "ForcedAlign=1" Then
-            Try
-
-
-                For i = 0 To SpotHeader.TotalSubtitles - 1
-                    FileGet(fileNo, ExtraData)
-                    lstSubtitle(i).ForcedAlign = ExtraData.ForcedAlign
-                Next
-            Catch ex As Exception
-
-            End Try
-        End If
+        End Try
         FileClose(fileNo)
         GetLastSubtitleOutTime()
         Return True
@@ -244,95 +251,102 @@ Public Class clsSpotFile
         Dim tmpString, tmpcomment As String
         Dim arrStr() As String
         Dim i As Integer
-        FileGet(fileNo, SpotHeader)
-        If SpotHeader.HeaderLen <> Len(SpotHeader) Then
+        Try
+            FileGet(fileNo, SpotHeader)
+            If SpotHeader.HeaderLen <> Len(SpotHeader) Then
+                MsgBox("This is not a valid Spot file")
+                FileClose(fileNo)
+                Return False
+            End If
+            ' The Unicode variant is accepted only when the version number is 7.
+            If SpotHeader.VersionNumber <> 7 Then
+                MsgBox("This is not a valid Spot Unicode file")
+                FileClose(fileNo)
+                Return False
+            End If
+
+            If SpotHeader.FileCharSet = CHARSET_HEBREW Or SpotHeader.FileCharSet = CHARSET_ARABIC Then
+                isRTL = True
+            Else
+                isRTL = False
+            End If
+
+            Select Case SpotHeader.FrameRate
+                Case 23
+                    OneFrame = 41.708374
+                Case 30
+                    If SpotHeader.DropFrame = True Then
+                        OneFrame = 33.3667
+                    Else
+                        OneFrame = 33.333332
+                    End If
+                Case Else
+                    OneFrame = 1000 / SpotHeader.FrameRate
+            End Select
+            tmpcomment = ""
+            tmpString = ""
+            For i = 0 To SpotHeader.TotalSubtitles - 1
+                lstSubtitle.Add(New clsSubtitleTemplate)
+
+                FileGet(fileNo, SpotXFile)
+                tmpString = SpotXFile.InCue
+                lstSubtitle(i).TimeIn = Trim(tmpString)
+                tmpString = SpotXFile.OutCue
+                lstSubtitle(i).AllItalics = CBool(SpotXFile.Italics)
+
+                lstSubtitle(i).TimeOut = Trim(tmpString)
+                lstSubtitle(i).Outline = SpotXFile.Outline
+                lstSubtitle(i).HAlign = SpotXFile.Align
+                lstSubtitle(i).Row = SpotXFile.Row
+                lstSubtitle(i).ForcedAlign = "00000000000"
+                ' The colour value is written as eleven digits, one per line: line j takes digit j.
+                ' All zeros means the text has no colour codes.
+                lstSubtitle(i).Color = SpotXFile.Color.ToString("00000000000")
+                lstSubtitle(i).VAlign = SpotXFile.Row
+                ' The subtitle text is decoded as UTF-16 little-endian. Despite its name, tmpcomment
+                ' holds the subtitle text here.
+                tmpcomment = System.Text.Encoding.Unicode.GetString(SpotXFile.SubtitleBytes)
+
+                Dim c As String = ""
+                If lstSubtitle(i).Color <> "00000000000" Then
+                    arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+
+                    For j = 0 To arrStr.Length - 1
+                        ' Each line is prefixed with its digit as a control character, Chr(0) to
+                        ' Chr(9). ConvertToAss later turns codes 1 to 7 into colour tags.
+                        c &= Chr(CInt(lstSubtitle(i).Color.Substring(j, 1))) & arrStr(j) & IIf(j <> arrStr.Length - 1, "\N", "")
+                    Next
+                    ' Digit 0 becomes Chr(7), so a line with code 0 inside a coloured subtitle is
+                    ' rendered white rather than left untagged.
+                    c = c.Replace(Chr(0), Chr(7))
+                    c = c.Replace(vbLf, "")
+                    tmpcomment = c
+                End If
+
+                ' This runs after the colour prefixes, so each colour character ends up inside the
+                ' {\i1} tag of its line.
+                If SpotXFile.Italics <> 0 Then
+                    arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+
+                    c = ""
+                    For j = 0 To arrStr.Length - 1
+                        c &= "{\i1}" & arrStr(j) & "{\i0}" & IIf(j <> arrStr.Length - 1, "\N", "")
+                    Next
+
+                    c = c.Replace(vbLf, "")
+                    tmpcomment = c
+                End If
+                tmpcomment = Replace(tmpcomment, "<", "{\i1} ")
+                tmpcomment = Replace(tmpcomment, ">", " {\i0}")
+                lstSubtitle(i).Text = tmpcomment
+
+            Next
+        Catch ex As Exception
+            ' A file that ends before its records do is not a valid Spot file either.
             MsgBox("This is not a valid Spot file")
             FileClose(fileNo)
             Return False
-        End If
-        ' The Unicode variant is accepted only when the version number is 7.
-        If SpotHeader.VersionNumber <> 7 Then
-            MsgBox("This is not a valid Spot Unicode file")
-            FileClose(fileNo)
-            Return False
-        End If
-
-        If SpotHeader.FileCharSet = CHARSET_HEBREW Or SpotHeader.FileCharSet = CHARSET_ARABIC Then
-            isRTL = True
-        Else
-            isRTL = False
-        End If
-
-        Select Case SpotHeader.FrameRate
-            Case 23
-                OneFrame = 41.708374
-            Case 30
-                If SpotHeader.DropFrame = True Then
-                    OneFrame = 33.3667
-                Else
-                    OneFrame = 33.333332
-                End If
-            Case Else
-                OneFrame = 1000 / SpotHeader.FrameRate
-        End Select
-        tmpcomment = ""
-        tmpString = ""
-        For i = 0 To SpotHeader.TotalSubtitles - 1
-            lstSubtitle.Add(New clsSubtitleTemplate)
-
-            FileGet(fileNo, SpotXFile)
-            tmpString = SpotXFile.InCue
-            lstSubtitle(i).TimeIn = Trim(tmpString)
-            tmpString = SpotXFile.OutCue
-            lstSubtitle(i).AllItalics = CBool(SpotXFile.Italics)
-
-            lstSubtitle(i).TimeOut = Trim(tmpString)
-            lstSubtitle(i).Outline = SpotXFile.Outline
-            lstSubtitle(i).HAlign = SpotXFile.Align
-            lstSubtitle(i).Row = SpotXFile.Row
-            lstSubtitle(i).ForcedAlign = "00000000000"
-            ' The colour value is written as eleven digits, one per line: line j takes digit j.
-            ' All zeros means the text has no colour codes.
-            lstSubtitle(i).Color = SpotXFile.Color.ToString("00000000000")
-            lstSubtitle(i).VAlign = SpotXFile.Row
-            ' The subtitle text is decoded as UTF-16 little-endian. Despite its name, tmpcomment
-            ' holds the subtitle text here.
-            tmpcomment = System.Text.Encoding.Unicode.GetString(SpotXFile.SubtitleBytes)
-
-            Dim c As String = ""
-            If lstSubtitle(i).Color <> "00000000000" Then
-                arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-
-                For j = 0 To arrStr.Length - 1
-                    ' Each line is prefixed with its digit as a control character, Chr(0) to
-                    ' Chr(9). ConvertToAss later turns codes 1 to 7 into colour tags.
-                    c &= Chr(CInt(lstSubtitle(i).Color.Substring(j, 1))) & arrStr(j) & IIf(j <> arrStr.Length - 1, "\N", "")
-                Next
-                ' Digit 0 becomes Chr(7), so a line with code 0 inside a coloured subtitle is
-                ' rendered white rather than left untagged.
-                c = c.Replace(Chr(0), Chr(7))
-                c = c.Replace(vbLf, "")
-                tmpcomment = c
-            End If
-
-            ' This runs after the colour prefixes, so each colour character ends up inside the
-            ' {\i1} tag of its line.
-            If SpotXFile.Italics <> 0 Then
-                arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-
-                c = ""
-                For j = 0 To arrStr.Length - 1
-                    c &= "{\i1}" & arrStr(j) & "{\i0}" & IIf(j <> arrStr.Length - 1, "\N", "")
-                Next
-
-                c = c.Replace(vbLf, "")
-                tmpcomment = c
-            End If
-            tmpcomment = Replace(tmpcomment, "<", "{\i1} ")
-            tmpcomment = Replace(tmpcomment, ">", " {\i0}")
-            lstSubtitle(i).Text = tmpcomment
-
-        Next
+        End Try
         FileClose(fileNo)
         GetLastSubtitleOutTime()
         Return True
@@ -345,10 +359,10 @@ Public Class clsSpotFile
     ''' </summary>
     Private Sub GetLastSubtitleOutTime()
         Dim lastOutTime As String
-        lastOutTime = lstSubtitle(lstSubtitle.Count - 1).TimeOut
         Try
-            ' If the last subtitle has no out cue, the one before it is used. Any parse error
-            ' leaves videoDurationInMinutes unchanged.
+            ' If the last subtitle has no out cue, the one before it is used. Any parse error,
+            ' or a file with no subtitles, leaves videoDurationInMinutes unchanged.
+            lastOutTime = lstSubtitle(lstSubtitle.Count - 1).TimeOut
             If lastOutTime = "" Then
                 lastOutTime = lstSubtitle(lstSubtitle.Count - 2).TimeOut
             End If
