@@ -222,7 +222,8 @@ Public Class InteropSubtitleToolStrip
         ''Remove a drop-down menu item
         Try
             Dim existingMenuItem As ToolStripItem
-            For Each existingMenuItem In Me.Comments.DropDownItems
+            ' A copy of the items is walked, as removing from the collection itself ends its walk.
+            For Each existingMenuItem In Me.Comments.DropDownItems.Cast(Of ToolStripItem)().ToList()
                 If existingMenuItem.Name = menuItemName Then
                     Me.Comments.DropDownItems.Remove(existingMenuItem)
                 End If
