@@ -1,5 +1,5 @@
 ' Stand-in for the DirectShowLib package, which is not served here, over DirectShow, which needs
-' COM and Windows. It has only the members that ClassVideoAnalyser (001) and clsAudioPlayer (005)
+' COM and Windows. It has only the members that ClassVideoAnalyser and clsAudioPlayer
 ' call. Decoding is handed on to ffmpeg and ffprobe: a source filter holds the streams that ffprobe
 ' finds in its file, one output pin each, and a sample grabber connected to a video stream gets the
 ' file's real frames, bottom-up in the RGB subtype that it asked for. Sound output and rendering are

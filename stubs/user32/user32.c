@@ -1,4 +1,4 @@
-/* Stand-in for the four user32.dll keyboard functions that the notes editor (002) calls through
+/* Stand-in for the four user32.dll keyboard functions that the notes editor calls through
  * DllImport, for Linux, where Mono loads libuser32.so in place of user32.dll. It translates keys
  * for a US keyboard layout and reads the real key state from the X server through libX11. */
 #include <stdint.h>
