@@ -152,13 +152,7 @@ Partial Public Class InteropNotes
       e.SuppressKeyPress = True
     End If
 
-    Dim keyCode As UInt32
-
-    keyCode = CType(e.KeyCode, Integer)
-    Dim unicodeKeyVal As UInt32
-    unicodeKeyVal = CType(MapVirtualKey(CType(keyCode, UInteger), MapType.MAPVK_VK_TO_CHAR), UInteger)
-    Dim preUnicodeInt As UInt32
-    preUnicodeInt = unicodeKeyVal And &H80000000
+    Dim unicodeKeyVal As UInt32 = MapVirtualKey(CUInt(e.KeyCode), MapType.MAPVK_VK_TO_CHAR)
     If m_enableKeycodeToUnicode Then
       Dim convertedToBinString As String = Convert.ToString(CType(unicodeKeyVal, Long), 2).PadLeft(32, "0"c)
 
@@ -190,14 +184,14 @@ Partial Public Class InteropNotes
                 e.KeyCode = Keys.Delete OrElse (e.KeyCode >= Keys.F1 AndAlso
                  e.KeyCode <= Keys.F12) OrElse e.KeyCode = Keys.Space OrElse
                e.KeyCode = Keys.Alt) Then
-          Dim keyCodeList As String
-          keyCodeList = KeyCodeToUnicode(e.KeyCode)
+          Dim keyText As String
+          keyText = KeyCodeToUnicode(e.KeyCode)
 
-          Select Case keyCodeList
+          Select Case keyText
             Case "", ".", ".", "?", Chr(34)
 
             Case Else
-              rtbEdit.SelectedText = keyCodeList
+              rtbEdit.SelectedText = keyText
               e.Handled = True
               e.SuppressKeyPress = True
           End Select
@@ -282,7 +276,7 @@ Partial Public Class InteropNotes
     rtbEdit.SelectionBullet = Not rtbEdit.SelectionBullet
   End Sub
 
-  Private Sub BlackToolStripMenuItem_Click(ByVal sender As System.Object,
+  Private Sub ColorMenuItem_Click(ByVal sender As System.Object,
          ByVal e As System.EventArgs) Handles RedToolStripMenuItem.Click,
          GreenToolStripMenuItem.Click, BlueToolStripMenuItem.Click,
          YellowToolStripMenuItem.Click, AquaToolStripMenuItem.Click,
@@ -357,19 +351,19 @@ Partial Public Class InteropNotes
 
     Dim d As DialogResult = ofdOpen.ShowDialog
     If d = System.Windows.Forms.DialogResult.OK Then
-      Dim rTBSTT As RichTextBoxStreamType = RichTextBoxStreamType.RichText
+      Dim streamType As RichTextBoxStreamType = RichTextBoxStreamType.RichText
       Select Case ofdOpen.FilterIndex
         Case 1
-          rTBSTT = RichTextBoxStreamType.RichText
+          streamType = RichTextBoxStreamType.RichText
         Case 2
-          rTBSTT = RichTextBoxStreamType.UnicodePlainText
+          streamType = RichTextBoxStreamType.UnicodePlainText
         Case 3
-          rTBSTT = RichTextBoxStreamType.PlainText
+          streamType = RichTextBoxStreamType.PlainText
         Case 4
           rtbEdit.Text = GetXMLText(ofdOpen.FileName)
       End Select
       If ofdOpen.FilterIndex <> 4 Then
-        rtbEdit.LoadFile(ofdOpen.FileName, rTBSTT)
+        rtbEdit.LoadFile(ofdOpen.FileName, streamType)
       End If
 
       m_fileIsDirty = False
@@ -415,9 +409,6 @@ Partial Public Class InteropNotes
     Dim d As DialogResult = sfdSave.ShowDialog
     If d = System.Windows.Forms.DialogResult.OK Then
       m_FileName = sfdSave.FileName
-
-      Dim txt() As String
-      txt = rtbEdit.Text.Split(New String() {ChrW(10) & ChrW(10)}, StringSplitOptions.None)
 
       Dim encoding As System.Text.Encoding
 
@@ -470,51 +461,51 @@ Partial Public Class InteropNotes
 
       Dim txt() As String
       txt = rtbEdit.Text.Split(New String() {ChrW(10) & ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
-      Dim SRTSB As New System.Text.StringBuilder
+      Dim srtText As New System.Text.StringBuilder
 
       Dim i As Int32
       For i = 0 To txt.Length - 1
-        SRTSB.Append((i + 1) & ChrW(13) & ChrW(10))
+        srtText.Append((i + 1) & ChrW(13) & ChrW(10))
 
-        Dim li() As String
+        Dim cueLines() As String
 
-        li = txt(i).Split(New String() {ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
+        cueLines = txt(i).Split(New String() {ChrW(10)}, StringSplitOptions.RemoveEmptyEntries)
 
         Dim delim As String
 
         delim = ""
 
-        If li(0).Contains(ChrW(9)) Then
+        If cueLines(0).Contains(ChrW(9)) Then
           delim = ChrW(9)
-        ElseIf li(0).Contains(" ") Then
+        ElseIf cueLines(0).Contains(" ") Then
           delim = " "
         End If
 
         Dim sTC As String
         Dim eTC As String
 
-        Dim tt() As String
+        Dim timecodes() As String
 
-        tt = li(0).Split(New String() {delim}, StringSplitOptions.RemoveEmptyEntries)
+        timecodes = cueLines(0).Split(New String() {delim}, StringSplitOptions.RemoveEmptyEntries)
 
-        sTC = SMPTECuesToSRTCues(tt(0))
-        eTC = SMPTECuesToSRTCues(tt(1))
+        sTC = SMPTECuesToSRTCues(timecodes(0))
+        eTC = SMPTECuesToSRTCues(timecodes(1))
 
-        SRTSB.Append(sTC & " --> " & eTC & ChrW(13) & ChrW(10))
+        srtText.Append(sTC & " --> " & eTC & ChrW(13) & ChrW(10))
 
         Dim j As Int32
-        For j = 1 To li.Length - 1
-          SRTSB.AppendLine(li(j))
+        For j = 1 To cueLines.Length - 1
+          srtText.AppendLine(cueLines(j))
         Next
 
         If i <> txt.Length - 1 Then
-          SRTSB.Append(ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10))
+          srtText.Append(ChrW(13) & ChrW(10) & ChrW(13) & ChrW(10))
         End If
 
       Next
 
-      Using srtsr As New System.IO.StreamWriter(fileName, False, encoding)
-        srtsr.Write(SRTSB)
+      Using writer As New System.IO.StreamWriter(fileName, False, encoding)
+        writer.Write(srtText)
       End Using
 
 
@@ -603,27 +594,27 @@ Partial Public Class InteropNotes
     Dim format As Integer = 6
 
     ' instantiate the Word Application object
-    Dim wordApplication1 As New Microsoft.Office.Interop.Word.Application()
-    wordApplication1.WindowState = Microsoft.Office.Interop.Word.WdWindowState.wdWindowStateMinimize
+    Dim wordApplication As New Microsoft.Office.Interop.Word.Application()
+    wordApplication.WindowState = Microsoft.Office.Interop.Word.WdWindowState.wdWindowStateMinimize
 
     ' Make a local reference to the Word DocumentsClass
-    Dim wordDocuments1 As Microsoft.Office.Interop.Word.Documents = wordApplication1.Documents
+    Dim wordDocuments As Microsoft.Office.Interop.Word.Documents = wordApplication.Documents
 
-    Dim wDocument2 As Object
+    Dim wordDocument As Object
 
     ' Open and create an instance of the Word document
-    wDocument2 = wordDocuments1.Open(fileNameIn)
+    wordDocument = wordDocuments.Open(fileNameIn)
 
     ' Assign the document file name to the Word document by 
     ' using the SaveAs method
-    wDocument2.SaveAs(fileNameOut, format)
+    wordDocument.SaveAs(fileNameOut, format)
 
     ' Close the Word document
-    wordApplication1.ActiveDocument.Close()
-    wordApplication1.Quit()
+    wordApplication.ActiveDocument.Close()
+    wordApplication.Quit()
 
-    wordApplication1 = Nothing
-    wDocument2 = Nothing
+    wordApplication = Nothing
+    wordDocument = Nothing
   End Sub
 
 #End Region

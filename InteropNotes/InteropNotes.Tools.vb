@@ -275,8 +275,8 @@ Partial Public Class InteropNotes
                 ReDim spellError(counter).errorSuggestions(spellingSuggestions.Count - 1)
                 spellError(counter).errorType = spellingSuggestions.SpellingErrorType
                 wdCount = 0
-                For Each wordSpillError In spellingSuggestions
-                    spellError(counter).errorSuggestions(wdCount) = wordSpillError.Name
+                For Each suggestion In spellingSuggestions
+                    spellError(counter).errorSuggestions(wdCount) = suggestion.Name
                     wdCount += 1
                 Next
                 counter += 1
@@ -457,8 +457,7 @@ Partial Public Class InteropNotes
         Public Shared Function [GetType](ByVal FILE_NAME As String) As Encoding
             ' Opens the file read-only and closes it after detection, also when detection throws.
             Using fs As New FileStream(FILE_NAME, FileMode.Open, FileAccess.Read)
-                Dim EncodingType As Encoding = [GetType](fs)
-                Return EncodingType
+                Return [GetType](fs)
             End Using
         End Function
 
@@ -472,22 +471,22 @@ Partial Public Class InteropNotes
             Dim UTF8_BOM As Byte() = New Byte(2) {&HEF, &HBB, &HBF}
 
             ' Encoding.Default, the system ANSI code page, is returned when no rule below matches.
-            Dim reVal As Encoding = Encoding.Default
-            Dim r As BinaryReader = New BinaryReader(fs, Encoding.Default)
+            Dim result As Encoding = Encoding.Default
+            Dim reader As BinaryReader = New BinaryReader(fs, Encoding.Default)
             Dim byteCount As Integer
             Int32.TryParse(fs.Length.ToString, byteCount)
-            Dim ss As Byte() = r.ReadBytes(byteCount)
+            Dim bytes As Byte() = reader.ReadBytes(byteCount)
             ' A file made only of bytes below 0x80 passes IsUTF8Bytes, so plain ASCII text is
             ' reported as UTF-8; the byte-order-mark checks run only when that test fails.
-            If IsUTF8Bytes(ss) OrElse (ss(0) = &HEF AndAlso ss(1) = &HBB AndAlso ss(2) = &HBF) Then
-                reVal = Encoding.UTF8
-            ElseIf ss.Length > 1 AndAlso ss(0) = &HFE AndAlso ss(1) = &HFF Then
-                reVal = Encoding.BigEndianUnicode
-            ElseIf ss.Length > 1 AndAlso ss(0) = &HFF AndAlso ss(1) = &HFE Then
-                reVal = Encoding.Unicode
+            If IsUTF8Bytes(bytes) OrElse (bytes(0) = UTF8_BOM(0) AndAlso bytes(1) = UTF8_BOM(1) AndAlso bytes(2) = UTF8_BOM(2)) Then
+                result = Encoding.UTF8
+            ElseIf bytes.Length > 1 AndAlso bytes(0) = BIG_ENDIAN_UNICODE_CODE(0) AndAlso bytes(1) = BIG_ENDIAN_UNICODE_CODE(1) Then
+                result = Encoding.BigEndianUnicode
+            ElseIf bytes.Length > 1 AndAlso bytes(0) = UNICODE_CODE(0) AndAlso bytes(1) = UNICODE_CODE(1) Then
+                result = Encoding.Unicode
             End If
-            r.Close()
-            Return reVal
+            reader.Close()
+            Return result
         End Function
 
         Private Shared Function IsUTF8Bytes(ByVal data As Byte()) As Boolean
