@@ -105,7 +105,7 @@ Partial Public Class BackgroundWorkerVideo
 
 #End Region
 
-#Region "added attempted interop property"
+#Region "Interop properties"
 
 
     Public Property fileName As String
@@ -144,7 +144,7 @@ Partial Public Class BackgroundWorkerVideo
 
 
 #End Region
-#Region "added interop methods "
+#Region "Analysis properties"
 
     ReadOnly Property maxValue As Integer
         Get
@@ -328,7 +328,7 @@ Partial Public Class BackgroundWorkerVideo
         End If
 
     End Sub
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerShotCuts.DoWork
+    Private Sub BackgroundWorkerShotCuts_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorkerShotCuts.DoWork
         'here we simply call analyser ProcessFile() which
         'does the processing in the background worker thread
 
@@ -339,10 +339,10 @@ Partial Public Class BackgroundWorkerVideo
 
 
     End Sub
-    Private Sub BackgroundWorker1_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles BackgroundWorkerShotCuts.Disposed
+    Private Sub BackgroundWorkerShotCuts_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles BackgroundWorkerShotCuts.Disposed
         RaiseEvent UpdateProgress("Worker disposed")
     End Sub
-    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerShotCuts.RunWorkerCompleted
+    Private Sub BackgroundWorkerShotCuts_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorkerShotCuts.RunWorkerCompleted
         'this sub is already routed through the invoke technique
         'so no need to use invoke
 
@@ -390,7 +390,7 @@ Partial Public Class BackgroundWorkerVideo
         End Try
     End Sub
 
-    Private Sub BackgroundWorker_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub BackgroundWorkerVideo_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.Label1.Text = "Processing video "
     End Sub
 
