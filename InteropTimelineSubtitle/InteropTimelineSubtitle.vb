@@ -285,9 +285,9 @@ Partial Public Class InteropTimelineSubtitle
             Return labelMainPanel.Font.Name
         End Get
         Set(ByVal value As String)
-            Dim font As FontStyle = labelMainPanel.Font.Style
+            Dim style As FontStyle = labelMainPanel.Font.Style
             Try
-                labelMainPanel.Font = New Font(value, labelMainPanel.Font.Size, font)
+                labelMainPanel.Font = New Font(value, labelMainPanel.Font.Size, style)
             Catch ex As Exception
             End Try
         End Set
@@ -301,8 +301,8 @@ Partial Public Class InteropTimelineSubtitle
             Return labelMainPanel.Font.Size
         End Get
         Set(ByVal value As Single)
-            Dim font As FontStyle = labelMainPanel.Font.Style
-            labelMainPanel.Font = New Font(labelMainPanel.Font.Name, value, font)
+            Dim style As FontStyle = labelMainPanel.Font.Style
+            labelMainPanel.Font = New Font(labelMainPanel.Font.Name, value, style)
         End Set
     End Property
     ''' <summary>
