@@ -273,14 +273,14 @@ Public Class InteropSubtitleToolStrip
         ' The split button's own arrow is not used; a press right of ButtonBounds (the arrow area)
         ' opens cmOutline instead. Presses on the main part fall through to ButtonClick.
         If e.X > Outline.ButtonBounds.Right Then
-            Dim pclsLoc As Point = New Point(Outline.Bounds.X, Outline.Bounds.Y)
-            Dim ptabLocScr As Point
+            Dim buttonLocation As Point = New Point(Outline.Bounds.X, Outline.Bounds.Y)
+            Dim screenLocation As Point
 
-            ptabLocScr = ToolStripMain.PointToScreen(pclsLoc)
+            screenLocation = ToolStripMain.PointToScreen(buttonLocation)
             ' Outline.Bounds is in ToolStripMain coordinates, so it is converted to screen before
             ' Show. The -1 makes the menu overlap the button's bottom edge by one pixel. For
             ' example, a strip at screen y=100 with a 22-pixel button puts the menu at y=121.
-            cmOutline.Show(ptabLocScr.X, ptabLocScr.Y + Outline.ButtonBounds.Height - 1)
+            cmOutline.Show(screenLocation.X, screenLocation.Y + Outline.ButtonBounds.Height - 1)
         End If
     End Sub
 #End Region
@@ -296,11 +296,11 @@ Public Class InteropSubtitleToolStrip
     End Sub
     Private Sub Color_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Color.MouseDown
         If e.X > Color.ButtonBounds.Right Then
-            Dim pclsLoc As Point = New Point(Color.Bounds.X, Color.Bounds.Y)
-            Dim ptabLocScr As Point
+            Dim buttonLocation As Point = New Point(Color.Bounds.X, Color.Bounds.Y)
+            Dim screenLocation As Point
 
-            ptabLocScr = ToolStripMain.PointToScreen(pclsLoc)
-            cmColor.Show(ptabLocScr.X, ptabLocScr.Y + Color.ButtonBounds.Height - 1)
+            screenLocation = ToolStripMain.PointToScreen(buttonLocation)
+            cmColor.Show(screenLocation.X, screenLocation.Y + Color.ButtonBounds.Height - 1)
         End If
     End Sub
 #End Region
@@ -318,11 +318,11 @@ Public Class InteropSubtitleToolStrip
 
     Private Sub Row_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Row.MouseDown
         If e.X > Row.ButtonBounds.Right Then
-            Dim pclsLoc As Point = New Point(Row.Bounds.X, Row.Bounds.Y)
-            Dim ptabLocScr As Point
+            Dim buttonLocation As Point = New Point(Row.Bounds.X, Row.Bounds.Y)
+            Dim screenLocation As Point
 
-            ptabLocScr = ToolStripMain.PointToScreen(pclsLoc)
-            cmRow.Show(ptabLocScr.X, ptabLocScr.Y + Row.ButtonBounds.Height - 1)
+            screenLocation = ToolStripMain.PointToScreen(buttonLocation)
+            cmRow.Show(screenLocation.X, screenLocation.Y + Row.ButtonBounds.Height - 1)
         End If
     End Sub
 #End Region
@@ -344,11 +344,11 @@ Public Class InteropSubtitleToolStrip
 
     Private Sub Comments_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Comments.MouseDown
         If e.X > Comments.ButtonBounds.Right Then
-            Dim pclsLoc As Point = New Point(Comments.Bounds.X, Comments.Bounds.Y)
-            Dim ptabLocScr As Point
+            Dim buttonLocation As Point = New Point(Comments.Bounds.X, Comments.Bounds.Y)
+            Dim screenLocation As Point
 
-            ptabLocScr = ToolStripMain.PointToScreen(pclsLoc)
-            cmComments.Show(ptabLocScr.X, ptabLocScr.Y + Comments.ButtonBounds.Height - 1)
+            screenLocation = ToolStripMain.PointToScreen(buttonLocation)
+            cmComments.Show(screenLocation.X, screenLocation.Y + Comments.ButtonBounds.Height - 1)
         End If
     End Sub
 

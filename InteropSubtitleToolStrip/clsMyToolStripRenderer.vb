@@ -12,8 +12,8 @@ Imports System.Runtime.InteropServices
 Public Class clsMyToolStripRenderer
     Inherits ToolStripProfessionalRenderer
     ''' <summary>
-    ''' Fill for pressed drop-down and split buttons. It has the same value as the literal used
-    ''' for checked-and-hovered and pressed buttons.
+    ''' Fill for pressed buttons, drop-down and split buttons, and for checked buttons under the
+    ''' mouse.
     ''' </summary>
     Private CheckedSelectedBackground As Color = Color.FromArgb(153, 204, 255)
     Private CheckedBackground As Color = Color.FromArgb(194, 224, 255)
@@ -61,18 +61,18 @@ Public Class clsMyToolStripRenderer
             normalState = True
             ' if we are Selected, then draw the Selection
             If e.Item.Selected AndAlso Not e.Item.Pressed Then
-                Using b As New SolidBrush(Color.FromArgb(153, 204, 255))
+                Using b As New SolidBrush(CheckedSelectedBackground)
                     e.Graphics.FillRectangle(b, bounds)
                 End Using
             Else
-                Using b As New SolidBrush(Color.FromArgb(194, 224, 255))
+                Using b As New SolidBrush(CheckedBackground)
                     e.Graphics.FillRectangle(b, bounds)
                 End Using
             End If
         ElseIf e.Item.Pressed Then
             ' if we are pressed, show CheckedState & PressedState
             normalState = True
-            Using b As New SolidBrush(Color.FromArgb(153, 204, 255))
+            Using b As New SolidBrush(CheckedSelectedBackground)
                 e.Graphics.FillRectangle(b, bounds)
             End Using
         ElseIf e.Item.Selected Then
