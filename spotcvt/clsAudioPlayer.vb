@@ -2,8 +2,8 @@ Imports DirectShowLib
 
 Public Class clsAudioPlayer
 
-    Dim gb As IGraphBuilder
-    Dim m_ss As IAMStreamSelect
+    Dim graphBuilder As IGraphBuilder
+    Dim m_streamSelect As IAMStreamSelect
     Dim MediaControl As IMediaControl
 
     Public failed As Boolean = False
@@ -26,22 +26,22 @@ Public Class clsAudioPlayer
 
 
             'Define the Filter Graph
-            gb = New FilterGraph()
+            graphBuilder = New FilterGraph()
 
             'Add the source filter
-            hr = gb.AddSourceFilter(FileName, "Nothing", sourceFilter)
+            hr = graphBuilder.AddSourceFilter(FileName, "Nothing", sourceFilter)
             DsError.ThrowExceptionForHR(hr)
 
-            MediaControl = gb
+            MediaControl = graphBuilder
 
             ' Only the output pin at index 1 is rendered; any other output pins stay unconnected.
-            Dim downloadedPinOut = DsFindPin.ByDirection(sourceFilter, PinDirection.Output, 1)
-            DsError.ThrowExceptionForHR(gb.Render(downloadedPinOut))
+            Dim sourcePinOut = DsFindPin.ByDirection(sourceFilter, PinDirection.Output, 1)
+            DsError.ThrowExceptionForHR(graphBuilder.Render(sourcePinOut))
 
 
             ' Nothing when the source filter lacks IAMStreamSelect; SetAudioStream then returns
             ' False.
-            m_ss = TryCast(sourceFilter, IAMStreamSelect)
+            m_streamSelect = TryCast(sourceFilter, IAMStreamSelect)
 
 
         Catch ex As Exception
@@ -58,8 +58,8 @@ Public Class clsAudioPlayer
         Try
             Dim hr As Integer
             ' Disables the stream, then enables it; only the second result is checked.
-            hr = m_ss.Enable(stream, 0)
-            hr = m_ss.Enable(stream, AMStreamSelectEnableFlags.Enable)
+            hr = m_streamSelect.Enable(stream, 0)
+            hr = m_streamSelect.Enable(stream, AMStreamSelectEnableFlags.Enable)
             DsError.ThrowExceptionForHR(hr)
 
         Catch ex As Exception

@@ -55,8 +55,8 @@ Public Class clsSpotFile
         <VBFixedString(128)> Public Reserved As String
     End Structure
     Private SpotHeader As SPOTFILEHEADER
-    Private SpotFile As SPOTSUBTITLE
-    Private SpotXFile As SPOTXSUBTITLE
+    Private SubtitleRecord As SPOTSUBTITLE
+    Private SubtitleXRecord As SPOTXSUBTITLE
     Private Const CHARSET_WESTERN As Integer = 0
     Private Const CHARSET_JAPANESE As Integer = 128
     Private Const CHARSET_KOREAN As Integer = 129
@@ -160,20 +160,20 @@ Public Class clsSpotFile
             For i = 0 To SpotHeader.TotalSubtitles - 1
                 lstSubtitle.Add(New clsSubtitleTemplate)
 
-                FileGet(fileNo, SpotFile)
-                tmpCue = SpotFile.InCue
+                FileGet(fileNo, SubtitleRecord)
+                tmpCue = SubtitleRecord.InCue
                 lstSubtitle(i).TimeIn = Trim(tmpCue)
-                tmpCue = SpotFile.OutCue
-                lstSubtitle(i).AllItalics = CBool(SpotFile.Italics)
+                tmpCue = SubtitleRecord.OutCue
+                lstSubtitle(i).AllItalics = CBool(SubtitleRecord.Italics)
                 lstSubtitle(i).TimeOut = Trim(tmpCue)
-                lstSubtitle(i).Outline = SpotFile.Outline
-                lstSubtitle(i).HAlign = SpotFile.Align
-                lstSubtitle(i).Row = SpotFile.Row
+                lstSubtitle(i).Outline = SubtitleRecord.Outline
+                lstSubtitle(i).HAlign = SubtitleRecord.Align
+                lstSubtitle(i).Row = SubtitleRecord.Row
                 ' Eleven zeros match the fixed eleven-character ForcedAlign field.
                 lstSubtitle(i).ForcedAlign = "00000000000"
-                lstSubtitle(i).VAlign = SpotFile.Row
+                lstSubtitle(i).VAlign = SubtitleRecord.Row
 
-                For k = 1 To SpotFile.SubtitleLen
+                For k = 1 To SubtitleRecord.SubtitleLen
                     FileGet(fileNo, tmpcharacter)
                     ' Each byte is held as one character. CharsetTextToUnicode turns the characters
                     ' back into bytes with code page 1252 and decodes them with the file's code page.
@@ -186,7 +186,7 @@ Public Class clsSpotFile
                 Dim c As String = ""
                 ' Whole-subtitle italics wrap each line separately. Blank lines are dropped. Example:
                 ' "A" CRLF "B" becomes {\i1}A{\i0}\N{\i1}B{\i0}.
-                If SpotFile.Italics <> 0 Then
+                If SubtitleRecord.Italics <> 0 Then
                     sArr = tmpString.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
                     For s = 0 To sArr.Length - 1
                         c &= "{\i1}" & sArr(s) & "{\i0}" & IIf(s <> sArr.Length - 1, "\N", "")
@@ -203,7 +203,7 @@ Public Class clsSpotFile
 
                 ' The comment bytes are stored as read, without the code page conversion applied to
                 ' the subtitle text.
-                For k = 1 To SpotFile.CommentsLen
+                For k = 1 To SubtitleRecord.CommentsLen
                     FileGet(fileNo, tmpcharacter)
                     tmpcomment &= Chr(tmpcharacter)
 
@@ -248,7 +248,7 @@ Public Class clsSpotFile
         Catch ex As Exception
             Return False
         End Try
-        Dim tmpString, tmpcomment As String
+        Dim tmpString, subtitleText As String
         Dim arrStr() As String
         Dim i As Integer
         Try
@@ -283,33 +283,32 @@ Public Class clsSpotFile
                 Case Else
                     OneFrame = 1000 / SpotHeader.FrameRate
             End Select
-            tmpcomment = ""
+            subtitleText = ""
             tmpString = ""
             For i = 0 To SpotHeader.TotalSubtitles - 1
                 lstSubtitle.Add(New clsSubtitleTemplate)
 
-                FileGet(fileNo, SpotXFile)
-                tmpString = SpotXFile.InCue
+                FileGet(fileNo, SubtitleXRecord)
+                tmpString = SubtitleXRecord.InCue
                 lstSubtitle(i).TimeIn = Trim(tmpString)
-                tmpString = SpotXFile.OutCue
-                lstSubtitle(i).AllItalics = CBool(SpotXFile.Italics)
+                tmpString = SubtitleXRecord.OutCue
+                lstSubtitle(i).AllItalics = CBool(SubtitleXRecord.Italics)
 
                 lstSubtitle(i).TimeOut = Trim(tmpString)
-                lstSubtitle(i).Outline = SpotXFile.Outline
-                lstSubtitle(i).HAlign = SpotXFile.Align
-                lstSubtitle(i).Row = SpotXFile.Row
+                lstSubtitle(i).Outline = SubtitleXRecord.Outline
+                lstSubtitle(i).HAlign = SubtitleXRecord.Align
+                lstSubtitle(i).Row = SubtitleXRecord.Row
                 lstSubtitle(i).ForcedAlign = "00000000000"
                 ' The colour value is written as eleven digits, one per line: line j takes digit j.
                 ' All zeros means the text has no colour codes.
-                lstSubtitle(i).Color = SpotXFile.Color.ToString("00000000000")
-                lstSubtitle(i).VAlign = SpotXFile.Row
-                ' The subtitle text is decoded as UTF-16 little-endian. Despite its name, tmpcomment
-                ' holds the subtitle text here.
-                tmpcomment = System.Text.Encoding.Unicode.GetString(SpotXFile.SubtitleBytes)
+                lstSubtitle(i).Color = SubtitleXRecord.Color.ToString("00000000000")
+                lstSubtitle(i).VAlign = SubtitleXRecord.Row
+                ' The subtitle text is decoded as UTF-16 little-endian.
+                subtitleText = System.Text.Encoding.Unicode.GetString(SubtitleXRecord.SubtitleBytes)
 
                 Dim c As String = ""
                 If lstSubtitle(i).Color <> "00000000000" Then
-                    arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                    arrStr = subtitleText.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
 
                     For j = 0 To arrStr.Length - 1
                         ' Each line is prefixed with its digit as a control character, Chr(0) to
@@ -320,13 +319,13 @@ Public Class clsSpotFile
                     ' rendered white rather than left untagged.
                     c = c.Replace(Chr(0), Chr(7))
                     c = c.Replace(vbLf, "")
-                    tmpcomment = c
+                    subtitleText = c
                 End If
 
                 ' This runs after the colour prefixes, so each colour character ends up inside the
                 ' {\i1} tag of its line.
-                If SpotXFile.Italics <> 0 Then
-                    arrStr = tmpcomment.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                If SubtitleXRecord.Italics <> 0 Then
+                    arrStr = subtitleText.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
 
                     c = ""
                     For j = 0 To arrStr.Length - 1
@@ -334,11 +333,11 @@ Public Class clsSpotFile
                     Next
 
                     c = c.Replace(vbLf, "")
-                    tmpcomment = c
+                    subtitleText = c
                 End If
-                tmpcomment = Replace(tmpcomment, "<", "{\i1} ")
-                tmpcomment = Replace(tmpcomment, ">", " {\i0}")
-                lstSubtitle(i).Text = tmpcomment
+                subtitleText = Replace(subtitleText, "<", "{\i1} ")
+                subtitleText = Replace(subtitleText, ">", " {\i0}")
+                lstSubtitle(i).Text = subtitleText
 
             Next
         Catch ex As Exception
@@ -391,9 +390,9 @@ Public Class clsSpotFile
             End If
         Next
 
-        Using objReader As New System.IO.StreamWriter(outFile, False, System.Text.Encoding.UTF8)
-            objReader.Write(outStr)
-            objReader.Close()
+        Using writer As New System.IO.StreamWriter(outFile, False, System.Text.Encoding.UTF8)
+            writer.Write(outStr)
+            writer.Close()
 
         End Using
     End Sub
@@ -424,19 +423,19 @@ Public Class clsSpotFile
         If videoWidth = 0 Then videoWidth = 720
         If videoHeight = 0 Then videoHeight = 576
 
-        Dim header As New StringBuilder
+        Dim script As New StringBuilder
         Log("ConvertToAss::Stringbuilder")
-        header.AppendLine("[Script Info]")
-        header.AppendLine("; Script generated by Spot 6")
-        header.AppendLine("ScriptType: v4.00+")
+        script.AppendLine("[Script Info]")
+        script.AppendLine("; Script generated by Spot 6")
+        script.AppendLine("ScriptType: v4.00+")
 
-        header.AppendLine("PlayResX: " & CStr(videoWidth))
-        header.AppendLine("PlayResY:" & CStr(videoHeight))
-        header.AppendLine()
-        header.AppendLine("[V4+ Styles]")
-        header.AppendLine("Format: Name, Fontname, Fontsize, PrimaryColour, SecondaryColour, OutlineColour, BackColour, Bold, Italic, Underline, StrikeOut, ScaleX, ScaleY, Spacing, Angle, BorderStyle, Outline, Shadow, Alignment, MarginL, MarginR, MarginV, Encoding")
+        script.AppendLine("PlayResX: " & CStr(videoWidth))
+        script.AppendLine("PlayResY:" & CStr(videoHeight))
+        script.AppendLine()
+        script.AppendLine("[V4+ Styles]")
+        script.AppendLine("Format: Name, Fontname, Fontsize, PrimaryColour, SecondaryColour, OutlineColour, BackColour, Bold, Italic, Underline, StrikeOut, ScaleX, ScaleY, Spacing, Angle, BorderStyle, Outline, Shadow, Alignment, MarginL, MarginR, MarginV, Encoding")
 
-        Dim aName As String
+        Dim backColor As String
         Dim fName As String
         Dim fSize As Single
         Dim fScaleX, fScaleY, fCharSpace As Integer
@@ -453,7 +452,7 @@ Public Class clsSpotFile
         bColor = "&H00" & GetASSABGR(Hex(My.Settings.RenderOutlineColor.ToArgb))
 
         Dim oColor2 As String = "&H" & Hex(My.Settings.RenderOutlineAlpha) & GetASSABGR(Hex(My.Settings.RenderOutlineColor.ToArgb))
-        aName = oColor
+        backColor = oColor
         fWeight = My.Settings.RenderFontWeight
         alignValue = 2
         italic = 0
@@ -484,19 +483,19 @@ Public Class clsSpotFile
             shadowSize = 0
         End If
         Log("ConvertToAss::Got Settings")
-        header.AppendLine("Style:StyleDefault," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor & "," & aName & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & "," & borderStyle & "," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
-        header.AppendLine("Style:StyleBoxed," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & bColor & "," & aName & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
+        script.AppendLine("Style:StyleDefault," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor & "," & backColor & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & "," & borderStyle & "," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
+        script.AppendLine("Style:StyleBoxed," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & bColor & "," & backColor & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
         ' Stripe styles have zero left and right margins so the box can reach both edges.
-        header.AppendLine("Style:StyleStripe," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & bColor & "," & aName & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2,0,0," & VertMarginv & "," & charset)
-        header.AppendLine("Style:StyleGhostBoxed," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor2 & "," & aName & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
-        header.AppendLine("Style:StyleGhostStripe," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor2 & "," & aName & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2,0,0," & VertMarginv & "," & charset)
-        header.AppendLine()
-        header.AppendLine("[Events]")
-        header.AppendLine("Format: Layer, Start, End, Style, Name, MarginL, MarginR, MarginV, Effect, Text")
+        script.AppendLine("Style:StyleStripe," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & bColor & "," & backColor & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2,0,0," & VertMarginv & "," & charset)
+        script.AppendLine("Style:StyleGhostBoxed," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor2 & "," & backColor & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2," & HorzMarginL & "," & HorzMarginR & "," & VertMarginv & "," & charset)
+        script.AppendLine("Style:StyleGhostStripe," & fName & "," & CStr(fSize) & "," & pColor & "," & sColor & "," & oColor2 & "," & backColor & "," & fWeight & "," & strikeout & "," & underline & "," & italic & "," & fScaleX & "," & fScaleY & "," & fCharSpace & "," & angle & ",3," & oSize & "," & shadowSize & ",2,0,0," & VertMarginv & "," & charset)
+        script.AppendLine()
+        script.AppendLine("[Events]")
+        script.AppendLine("Format: Layer, Start, End, Style, Name, MarginL, MarginR, MarginV, Effect, Text")
         defaultStyle = "StyleDefault"
         Log("ConvertToAss::Start loop")
         Dim tStart, tEnd As String
-        Dim strSRT As String
+        Dim alignTag As String
         Dim lastV As Integer = 0
         ' The usable height between the two vertical margins is split into ten row steps. Example:
         ' 576 high with a margin of 58 gives (576 - 116) / 10 = 46.
@@ -538,9 +537,9 @@ Public Class clsSpotFile
                     tEnd = TimeToASS(FormatCues(lstSubtitle(i).TimeOut), OneFrame)
                     ' Alignment 1 gets no tag, so the style's bottom-centre alignment applies.
                     If lstSubtitle(i).HAlign = 1 Then
-                        strSRT = ""
+                        alignTag = ""
                     Else
-                        strSRT = HAlignmentToASSMeaning(lstSubtitle(i).HAlign)
+                        alignTag = HAlignmentToASSMeaning(lstSubtitle(i).HAlign)
                     End If
 
                     ' Rows above 10 are capped here so the text cannot go past the top margin. The
@@ -550,7 +549,7 @@ Public Class clsSpotFile
                     ' margin. Example: row 3 gives 58 + 3 * 46 = 196, and row 10 gives 518, which
                     ' is the height minus the margin.
                     lastV = VertMarginv + (betweenHeight * lstSubtitle(i).VAlign)
-                    header.Append("Dialogue: 0," & tStart & "," & tEnd & "," & defaultStyle & ",,0,0," & lastV.ToString & ",,")
+                    script.Append("Dialogue: 0," & tStart & "," & tEnd & "," & defaultStyle & ",,0,0," & lastV.ToString & ",,")
                     ' Control characters 1 to 7 in the text are colour codes. Their presence makes
                     ' each line break reset to the primary colour.
                     For s = 1 To 7
@@ -558,33 +557,33 @@ Public Class clsSpotFile
                             hasColor = True
                         End If
                     Next
-                    Dim tmpStrip As String
+                    Dim dialogueText As String
                     If hasColor = True Then
                         ' Substring(4, 6) skips "&H" and two alpha characters to get the six
                         ' colour characters of pColor.
-                        tmpStrip = lstSubtitle(i).Text.Replace(vbCrLf, "\N{\c&H" & pColor.Substring(4, 6) & "&}")
+                        dialogueText = lstSubtitle(i).Text.Replace(vbCrLf, "\N{\c&H" & pColor.Substring(4, 6) & "&}")
                     Else
-                        tmpStrip = lstSubtitle(i).Text.Replace(vbCrLf, "\N")
+                        dialogueText = lstSubtitle(i).Text.Replace(vbCrLf, "\N")
                     End If
                     ' This must run after CRLF has been turned into \N, so that every line break
                     ' gets the extra spacing.
                     If lineSp.Length > 0 Then
-                        tmpStrip = tmpStrip.Replace("\N", lineSp)
+                        dialogueText = dialogueText.Replace("\N", lineSp)
                     End If
                     ' Stripe styles widen the horizontal border to half the frame width so the box
                     ' spans the frame. Example: 720 wide gives \xbord360.
-                    If isStripe = True Then tmpStrip = "{\xbord" & (videoWidth / 2).ToString & "}" & tmpStrip
+                    If isStripe = True Then dialogueText = "{\xbord" & (videoWidth / 2).ToString & "}" & dialogueText
                     ' Colour codes 1 to 7 map to red, green, yellow, blue, magenta, cyan and
                     ' white. This must come after the hasColor check, which looks for the raw
                     ' codes.
-                    tmpStrip = tmpStrip.Replace(Chr(1), GetFormattedASSABGR(Hex(Color.Red.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(2), GetFormattedASSABGR(Hex(Color.Green.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(3), GetFormattedASSABGR(Hex(Color.Yellow.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(4), GetFormattedASSABGR(Hex(Color.Blue.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(5), GetFormattedASSABGR(Hex(Color.Magenta.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(6), GetFormattedASSABGR(Hex(Color.Cyan.ToArgb)))
-                    tmpStrip = tmpStrip.Replace(Chr(7), GetFormattedASSABGR(Hex(Color.White.ToArgb)))
-                    header.AppendLine(strSRT & tmpStrip)
+                    dialogueText = dialogueText.Replace(Chr(1), GetFormattedASSABGR(Hex(Color.Red.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(2), GetFormattedASSABGR(Hex(Color.Green.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(3), GetFormattedASSABGR(Hex(Color.Yellow.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(4), GetFormattedASSABGR(Hex(Color.Blue.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(5), GetFormattedASSABGR(Hex(Color.Magenta.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(6), GetFormattedASSABGR(Hex(Color.Cyan.ToArgb)))
+                    dialogueText = dialogueText.Replace(Chr(7), GetFormattedASSABGR(Hex(Color.White.ToArgb)))
+                    script.AppendLine(alignTag & dialogueText)
                 End If
             Next
         Catch ex As Exception
@@ -592,10 +591,10 @@ Public Class clsSpotFile
         End Try
         Log("ConvertToAss::Done loop")
         ' The true flag makes the writer emit a UTF-8 byte order mark.
-        Dim widener As New UTF8Encoding(True)
-        Using objReader As New System.IO.StreamWriter(outFile, False, widener)
-            objReader.Write(header)
-            objReader.Close()
+        Dim utf8WithBom As New UTF8Encoding(True)
+        Using writer As New System.IO.StreamWriter(outFile, False, utf8WithBom)
+            writer.Write(script)
+            writer.Close()
 
 
         End Using
@@ -620,7 +619,7 @@ Public Class clsSpotFile
             Case CHARSET_CENTRAL_EUROPEAN : Return 1250
         End Select
     End Function
-    Public Function CharsetTextToUnicode(ByVal text As String, ByVal encoding As Integer) As String
+    Public Function CharsetTextToUnicode(ByVal text As String, ByVal charset As Integer) As String
         If text = Nothing Then Return ""
         If text.Length = 0 Then Return ""
         ' Charset values not listed make CharsetToCodepage return 0, and GetEncoding(0) gives the
@@ -629,7 +628,7 @@ Public Class clsSpotFile
         Dim localized As System.Text.Encoding
 
         Dim bytes() As Byte = western.GetBytes(text)
-        localized = System.Text.Encoding.GetEncoding(CharsetToCodepage(encoding))
+        localized = System.Text.Encoding.GetEncoding(CharsetToCodepage(charset))
         Return localized.GetString(bytes)
 
     End Function
@@ -638,7 +637,7 @@ Public Class clsSpotFile
 
         frmQuickView.SubtitleListView.Items.Clear()
         frmQuickView.SubtitleListView.BeginUpdate()
-        Dim temp As String = ""
+        Dim displayText As String = ""
         Dim outline As String = ""
         Try
 
@@ -649,18 +648,18 @@ Public Class clsSpotFile
                 frmQuickView.SubtitleListView.Items(I).SubItems.Add(FormatCues(lstSubtitle(I).TimeIn))
 
                 frmQuickView.SubtitleListView.Items(I).SubItems.Add(FormatCues(lstSubtitle(I).TimeOut))
-                Dim Tmp1() As String
-                Dim cc As Integer
+                Dim textLines() As String
+                Dim lineBreaks As Integer
 
-                ' cc is one less than the number of split pieces and is passed to RowCodeReadable
-                ' as the line count.
-                Tmp1 = lstSubtitle(I).Text.Split(vbCrLf)
-                cc = Tmp1.Length - 1
-                temp = Replace(lstSubtitle(I).Text, vbCrLf, "¶")
+                ' lineBreaks is one less than the number of split pieces and is passed to
+                ' RowCodeReadable as the line count.
+                textLines = lstSubtitle(I).Text.Split(vbCrLf)
+                lineBreaks = textLines.Length - 1
+                displayText = Replace(lstSubtitle(I).Text, vbCrLf, "¶")
 
-                frmQuickView.SubtitleListView.Items(I).SubItems.Add(temp)
+                frmQuickView.SubtitleListView.Items(I).SubItems.Add(displayText)
                 frmQuickView.SubtitleListView.Items(I).SubItems.Add(AlignmentToString(lstSubtitle(I).HAlign))
-                frmQuickView.SubtitleListView.Items(I).SubItems.Add(CStr(RowCodeReadable(lstSubtitle(I).Row, cc)))
+                frmQuickView.SubtitleListView.Items(I).SubItems.Add(CStr(RowCodeReadable(lstSubtitle(I).Row, lineBreaks)))
                 Select Case lstSubtitle(I).Outline
                     Case 128
                         outline = "None"
@@ -692,7 +691,7 @@ Public Class clsSpotFile
         frmQuickView = Nothing
     End Sub
     ''' <summary>
-    ''' Example: row 9 with cc 1 gives |11 - 10| = 1.
+    ''' Example: row 9 with lines 1 gives |11 - 10| = 1.
     ''' </summary>
     Private Function RowCodeReadable(rowCode As Integer, lines As Integer) As Integer
         Return Math.Abs(MAX_LINES - (rowCode + lines))
