@@ -199,7 +199,7 @@ Partial Public Class InteropNotes
     Dim LastFoundLocation As Integer = 0
     Dim LastButtonWasNext As Boolean = True
     Dim currentSpellingError As Integer = 0
-    Dim SpellCheckLanguage As Integer = &H809
+    Dim SpellCheckLanguage As Integer = Microsoft.Office.Interop.Word.WdLanguageID.wdEnglishUK
 
     Private Sub btnSaveFile_ButtonClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveFile.ButtonClick
         RaiseEvent SaveClicked()

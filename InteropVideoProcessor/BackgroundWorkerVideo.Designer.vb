@@ -1,5 +1,5 @@
 Imports System.Runtime.InteropServices
-<ComClass("eeb5d5e2-9d54-4586-8f2f-ff0d5a291d97", "98254364-9ff4-48a3-bb31-032e8f0c2d8f", "7ecc4500-e794-4773-84b3-5a18c9587efe")> _
+<ComClass(BackgroundWorkerVideo.ClassId, BackgroundWorkerVideo.InterfaceId, BackgroundWorkerVideo.EventsId)> _
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BackgroundWorkerVideo
     Inherits System.Windows.Forms.UserControl

@@ -458,12 +458,12 @@ Public Class clsSpotFile
         italic = 0
         strikeout = 0
         underline = 0
-        fScaleX = CInt(My.Settings.RenderFontScaleX)
-        fScaleY = CInt(My.Settings.RenderFontScaleY)
-        fCharSpace = CInt(My.Settings.RenderTextCharacterSpacing)
+        fScaleX = My.Settings.RenderFontScaleX
+        fScaleY = My.Settings.RenderFontScaleY
+        fCharSpace = My.Settings.RenderTextCharacterSpacing
         Dim lineSpacing As Integer = My.Settings.RenderTextLineSpacing
-        oSize = CInt(My.Settings.RenderBorderSize)
-        shadowSize = CInt(My.Settings.RenderShadowSize)
+        oSize = My.Settings.RenderBorderSize
+        shadowSize = My.Settings.RenderShadowSize
         angle = 0
         borderStyle = 1
         ' Margins are percentages of the frame size. Example: 10 percent of 576 is 57.6, which
@@ -471,7 +471,7 @@ Public Class clsSpotFile
         HorzMarginL = CInt((My.Settings.RenderMarginL / 100) * videoWidth)
         HorzMarginR = CInt((My.Settings.RenderMarginR / 100) * videoWidth)
         VertMarginv = CInt((My.Settings.RenderMarginV / 100) * videoHeight)
-        charset = 0
+        charset = CHARSET_WESTERN
         If isRTL Then
             charset = CHARSET_ARABIC
         End If
@@ -624,7 +624,7 @@ Public Class clsSpotFile
         If text.Length = 0 Then Return ""
         ' Charset values not listed make CharsetToCodepage return 0, and GetEncoding(0) gives the
         ' system default code page.
-        Dim western As System.Text.Encoding = System.Text.Encoding.GetEncoding(CharsetToCodepage(0))
+        Dim western As System.Text.Encoding = System.Text.Encoding.GetEncoding(CharsetToCodepage(CHARSET_WESTERN))
         Dim localized As System.Text.Encoding
 
         Dim bytes() As Byte = western.GetBytes(text)
